@@ -1,0 +1,172 @@
+Imports Microsoft.Office.Interop.Excel
+Imports Microsoft.VisualBasic.MsgBoxStyle
+Public Class Frm_THCS_THPT
+
+    Function GetAppDataPath() As String
+        ' Ends with a backslash, so file names are appended directly.
+        Return System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\Ho tro Excel\"
+    End Function
+    Private Sub btn_nx_Click(sender As Object, e As EventArgs) Handles btn_nx.Click
+        Dim tx As Integer
+        Dim tx_rowsend As Integer
+        Dim capnx As Integer
+        Dim adr_tim_nx As Integer
+        Dim cmth As String
+        Dim rd_cert As Integer
+        Dim x As Microsoft.Office.Interop.Excel.Application = Nothing
+        Dim wb As Workbook = Nothing
+        Dim ws As Worksheet = Nothing
+        Dim NXwb As Workbook = Nothing
+        Dim NXsheet As Worksheet = Nothing
+        Dim rd As New Random
+
+        x = Globals.ThisAddIn.Application
+        Dim permit_msg As String = "Các sheet đang chọn phải có số cột điểm TX giống nhau. Thầy (cô) có muốn tiếp tục?"
+        Dim permit_stl As String = vbYesNo Or vbCritical Or vbDefaultButton2
+        Dim permit_title As String = "Thông báo"
+        Dim permit As String = MsgBox(permit_msg, permit_stl, permit_title)
+
+        If permit = vbYes Then
+
+            wb = x.ActiveWorkbook
+
+            ' The three modes are mutually exclusive. If both boxes are checked, no branch runs,
+            ' yet the completion message is still shown.
+            If cbox_nxtieuhoc_by_danhgia.Checked = False And cbox_nxtieuhoc_by_diem.Checked = False Then
+                NXwb = x.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+                NXsheet = NXwb.Worksheets("nxtrunghoc")
+                x.ActiveWindow.WindowState = XlWindowState.xlMinimized
+                ' Opening the template makes it the active window. Reactivating the user's
+                ' workbook makes ActiveWindow.SelectedSheets refer to the sheets the user
+                ' selected.
+                wb.Activate()
+
+                'Tìm Row cuối của Sheet "nxtrunghoc"
+                capnx = NXsheet.Range("A" & NXsheet.Rows.Count).End(XlDirection.xlUp).Row - 1
+
+
+                For Each ws In x.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
+                    tx = txtbox_hs_fisrt.Text
+                    cmth = ws.Range("A" & tx).Value 'cmth: cột mã thông hiệu (kiểm tra xem là coi đã hết danh sách học sinh hay chưa)
+                    ' Column A is scanned down to its first empty cell; tx ends on that empty row.
+                    Do While cmth <> ""
+                        'Based on Row of first student'name (txtbox_hs_fisrt.Text) in excel file
+                        'count total number of student base on first student'name
+                        tx = tx + 1
+                        cmth = ws.Range("A" & tx).Value
+                    Loop
+                    tx_rowsend = tx
+
+                    For tx = txtbox_hs_fisrt.Text To tx_rowsend     'Duyệt qua từng dòng dữ liệu trong sheet, tính từ "tx"
+                        'Tìm row tương ứng trong mauNX.xlsx
+                        On Error Resume Next
+                        If ws.Range(txtbox_dtb.Text & tx).Value <> "" Then
+                            ' capnx is the last used row minus one, so rows 2 to capnx+1 cover
+                            ' every template row below the header. For example, last row 12 gives
+                            ' capnx 11, and rows 2 to 12 are scanned.
+                            For adr_tim_nx = 2 To capnx + 1
+                                ' There is no Exit For, so when score ranges overlap, the last
+                                ' matching template row is the one written.
+                                If ws.Range(txtbox_dtb.Text & tx).Value >= NXsheet.Range("A" & adr_tim_nx).Value And ws.Range(txtbox_dtb.Text & tx).Value <= NXsheet.Range("B" & adr_tim_nx).Value Then
+                                    ws.Range(txtbox_nx.Text & tx).Value = NXsheet.Range("C" & adr_tim_nx).Value      'Nhập nhận xét vào sheet đang chọn
+                                End If
+                            Next
+                        End If
+                    Next
+
+                Next
+
+            End If
+
+
+            If cbox_nxtieuhoc_by_diem.Checked = True And cbox_nxtieuhoc_by_danhgia.Checked = False Then
+
+                NXwb = x.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+                NXsheet = NXwb.Worksheets("nxtieuhoc_diem")
+                x.ActiveWindow.WindowState = XlWindowState.xlMinimized
+                wb.Activate()
+
+                'Tìm Row cuối của Sheet "nxtieuhoc_diem"
+                capnx = NXsheet.Range("A" & NXsheet.Rows.Count).End(XlDirection.xlUp).Row - 1
+
+
+                For Each ws In x.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
+                    tx = txtbox_hs_fisrt.Text
+                    cmth = ws.Range("A" & tx).Value 'cmth: cột mã thông hiệu (kiểm tra xem là coi đã hết danh sách học sinh hay chưa)
+                    Do While cmth <> ""
+                        'Based on Row of first student'name (txtbox_hs_fisrt.Text) in excel file
+                        'count total number of student base on first student'name
+                        tx = tx + 1
+                        cmth = ws.Range("A" & tx).Value
+                    Loop
+                    tx_rowsend = tx
+
+                    For tx = txtbox_hs_fisrt.Text To tx_rowsend     'Duyệt qua từng dòng dữ liệu trong sheet, tính từ "tx"
+                        'Tìm row tương ứng trong mauNX.xlsx
+                        On Error Resume Next
+                        If ws.Range(txtbox_dtb.Text & tx).Value <> "" Then
+                            For adr_tim_nx = 2 To capnx + 1
+                                If ws.Range(txtbox_dtb.Text & tx).Value = NXsheet.Range("A" & adr_tim_nx).Value Then
+                                    ws.Range(txtbox_nx.Text & tx).Value = NXsheet.Range("B" & adr_tim_nx).Value      'Nhập nhận xét vào sheet đang chọn
+                                End If
+                            Next
+                        End If
+                    Next
+                Next
+
+            End If     'Kết thúc coi điểm số bên tiểu học
+
+            If cbox_nxtieuhoc_by_danhgia.Checked = True And cbox_nxtieuhoc_by_diem.Checked = False Then
+
+                NXwb = x.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+                NXsheet = NXwb.Worksheets("nxtieuhoc_danhgia")
+                x.ActiveWindow.WindowState = XlWindowState.xlMinimized
+                wb.Activate()
+
+                For Each ws In x.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
+                    tx = txtbox_hs_fisrt.Text
+                    cmth = ws.Range("A" & tx).Value 'cmth: cột mã thông hiệu (kiểm tra xem là coi đã hết danh sách học sinh hay chưa)
+                    Do While cmth <> ""
+                        'Based on Row of first student'name (txtbox_hs_fisrt.Text) in excel file
+                        'count total number of student base on first student'name
+                        tx = tx + 1
+                        cmth = ws.Range("A" & tx).Value
+                    Loop
+                    ' Unlike the other two modes, this stops at the last row whose column A is
+                    ' non-empty, so the first blank row is not visited.
+                    tx_rowsend = tx - 1
+
+                    For tx = txtbox_hs_fisrt.Text To tx_rowsend     'Duyệt qua từng dòng dữ liệu trong sheet, tính từ "tx"
+                        If ws.Range(txtbox_dtb.Text & tx).Value = "H" Then
+                            ' Random.Next excludes its upper bound, so H picks phrase rows 2 to 4,
+                            ' T picks rows 6 to 8, and C always picks row 10.
+                            rd_cert = rd.Next(2, 5)
+                        End If
+                        If ws.Range(txtbox_dtb.Text & tx).Value = "T" Then
+                            rd_cert = rd.Next(6, 9)
+                        End If
+                        If ws.Range(txtbox_dtb.Text & tx).Value = "C" Then
+                            rd_cert = rd.Next(10, 11)
+                        End If
+                        ' If the cell is not H, T or C, rd_cert keeps the row picked for an
+                        ' earlier student.
+                        ws.Range(txtbox_nx.Text & tx).Value = NXsheet.Range("B" & rd_cert).Value
+                    Next
+                Next
+
+            End If     'Kết thúc coi đánh giá bên tiểu học
+
+            If NXwb IsNot Nothing Then
+                NXwb.Close()
+            End If
+            Me.Close()
+            MsgBox("Chương trình hoàn tất. Thầy cô hãy kiểm tra lại nhé.", vbOKOnly, "Thông báo")
+
+        End If
+    End Sub
+
+    Private Sub btn_dongfrm_Click(sender As Object, e As EventArgs) Handles btn_dongfrm.Click
+        Me.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,156 @@
+Imports Microsoft.Office.Tools.Ribbon
+Imports Microsoft.Office.Interop.Excel
+
+Partial Public Class HotroExcel
+    Inherits RibbonBase
+
+    Private Sub btn_nhanxet_VNEN_Click(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs) Handles btn_nhanxet_VNEN.Click
+
+        Dim apps As Application = Nothing
+        Dim wb As Workbook = Nothing
+        Dim ws As Worksheet = Nothing
+        Dim wbNX As Workbook = Nothing
+        Dim wsNX As Worksheet = Nothing
+
+        apps = Globals.ThisAddIn.Application
+
+
+        Dim i, lastrow1, lastrow2, col, row As Integer
+        Dim value As String
+        Dim l, r, cot1, ten As String
+        r = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
+        cot1 = 276
+        ten = "Thông báo"
+
+        ' Style 276 shows Yes/No buttons with the critical icon and No as the default button.
+        l = MsgBox(r, cot1, ten)
+        If l = vbYes Then
+
+            ' Captured before the template is opened, because opening it makes the template the
+            ' active workbook.
+            wb = apps.ActiveWorkbook
+
+            wbNX = apps.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+            ' This minimizes the window that is active after Open, which is the template's window.
+            apps.ActiveWindow.WindowState = XlWindowState.xlMinimized
+            wsNX = wbNX.Worksheets("Sheet1")
+
+            col = 2
+            value = wsNX.Range("A" & col).Value
+            Do While Not (value = "")
+                col = col + 1
+                value = wsNX.Range("A" & col).Value
+            Loop
+            ' This is the first empty row in column A of the template. For example, ranges in rows
+            ' 2–5 give 6.
+            lastrow1 = col
+
+            For i = 1 To wb.Sheets.Count
+                ws = wb.Sheets(i)
+                row = 8
+                value = ws.Range("A" & row).Value
+                Do While Not (value = "")
+                    row = row + 1
+                    value = ws.Range("A" & row).Value
+                Loop
+                ' This is the first row from 8 down with an empty column A. The loop below runs up
+                ' to and including it.
+                lastrow2 = row
+
+                For row = 8 To lastrow2
+                    ' From here on, a failing read or comparison is skipped and the next statement
+                    ' runs.
+                    On Error Resume Next
+                    ' Rows with no score in column J get no comment.
+                    If ws.Range("J" & row).Value <> "" Then
+                        For col = 2 To lastrow1
+
+                            ' Both bounds are inclusive. If ranges overlap, the last matching
+                            ' template row wins because it writes over earlier matches.
+                            If (ws.Range("J" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("J" & row).Value <= wsNX.Range("B" & col).Value) Then
+                                ws.Range("E" & row).Value = wsNX.Range("C" & col).Value
+                                ws.Range("F" & row).Value = wsNX.Range("D" & col).Value
+                            End If
+                        Next
+                    End If
+                Next
+
+            Next
+            wbNX.Close()
+            MsgBox("Chương trình hoàn tất. Thầy cô hãy kiểm tra lại nhé.", MsgBoxStyle.OkOnly, "Thông báo")
+        End If
+
+
+    End Sub
+
+    Private Sub btn_nhanxet_HCM_Click(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs) Handles btn_nhanxet_HCM.Click
+
+        Dim apps As Application = Nothing
+        Dim wb As Workbook = Nothing
+        Dim ws As Worksheet = Nothing
+        Dim wbNX As Workbook = Nothing
+        Dim wsNX As Worksheet = Nothing
+
+        apps = Globals.ThisAddIn.Application
+
+
+        Dim i, lastrow1, lastrow2, col, row As Integer
+        Dim value As String
+        Dim l, r, cot1, ten As String
+        r = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
+        cot1 = 276
+        ten = "Thông báo"
+
+        l = MsgBox(r, cot1, ten)
+        If l = vbYes Then
+
+            wb = apps.ActiveWorkbook
+
+            wbNX = apps.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+            apps.ActiveWindow.WindowState = XlWindowState.xlMinimized
+            wsNX = wbNX.Worksheets("Sheet1")
+
+            col = 2
+            value = wsNX.Range("A" & col).Value
+            Do While Not (value = "")
+                col = col + 1
+                value = wsNX.Range("A" & col).Value
+            Loop
+            lastrow1 = col
+
+            For i = 1 To wb.Sheets.Count
+                ws = wb.Sheets(i)
+                row = 7
+                value = ws.Range("A" & row).Value
+                Do While Not (value = "")
+                    row = row + 1
+                    value = ws.Range("A" & row).Value
+                Loop
+                lastrow2 = row
+
+                For row = 7 To lastrow2
+                    On Error Resume Next
+                    If ws.Range("F" & row).Value <> "" Then
+                        For col = 2 To lastrow1
+
+                            If (ws.Range("F" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("F" & row).Value <= wsNX.Range("B" & col).Value) Then
+                                ws.Range("I" & row).Value = wsNX.Range("C" & col).Value
+                            End If
+                        Next
+                    End If
+                Next
+
+            Next
+            wbNX.Close()
+            MsgBox("Chương trình hoàn tất. Thầy cô hãy kiểm tra lại nhé.", MsgBoxStyle.OkOnly, "Thông báo")
+        End If
+    End Sub
+
+    Public Function GetRandom(ByVal Min As Integer, ByVal Max As Integer) As Integer
+        ' Static keeps one generator across calls, so calls made close together do not reuse the
+        ' same time-based seed.
+        Static Generator As System.Random = New System.Random()
+        ' Max is exclusive, so GetRandom(1, 10) returns 1 to 9. Max less than Min throws.
+        Return Generator.Next(Min, Max)
+    End Function
+End Class
