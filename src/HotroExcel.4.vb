@@ -4,7 +4,7 @@ Imports System.IO
 Partial Public Class HotroExcel
     Inherits Microsoft.Office.Tools.Ribbon.RibbonBase
 
-    Private Sub btn_nhanxet_csdl_PhuTho_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_nhanxet_csdl_PhuTho.Click
+    Private Sub btn_nhanxet_csdl_PhuTho_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_nhanxet_csdl_PhuTho.Click, btn_nhanxet_csdl_hungyen.Click
         Dim xlApp As Excel.Application = Nothing
         Dim xlWb_tonghop As Excel.Workbook = Nothing
         Dim xlWS_tonghop As Excel.Worksheet = Nothing
@@ -153,7 +153,7 @@ Partial Public Class HotroExcel
         form_xdt = Nothing
     End Sub
 
-    Private Sub btn_changecase_Click(sender As Object, e As RibbonControlEventArgs)
+    Private Sub btn_changecase_Click(sender As Object, e As RibbonControlEventArgs) Handles SplitButton6.Click
         Dim form_chc = New Frm_Change_Case()
         form_chc.Show()
         form_chc = Nothing

@@ -3,7 +3,7 @@ Imports Microsoft.Office.Tools.Ribbon
 Partial Public Class HotroExcel
     Inherits RibbonBase
 
-    Private Sub btn_taikhoan_nganhang_tdn_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_taikhoan_nganhang_tdn.Click
+    Private Sub btn_taikhoan_nganhang_tdn_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_taikhoan_nganhang_quadevel.Click
         Dim frmSTK = New Frm_STK
         ' Show is modeless, so the form stays open after the handler drops its reference.
         frmSTK.Show()
@@ -15,6 +15,12 @@ Partial Public Class HotroExcel
         Dim frmXeplop = New Frm_xeplop
         frmXeplop.Show()
         frmXeplop = Nothing
+    End Sub
+
+    Private Sub btn_unprotect_sheet_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_unprotect_sheet.Click
+        Dim xlapp As Microsoft.Office.Interop.Excel.Application = Globals.ThisAddIn.Application
+        Dim xlsheet As Worksheet = xlapp.ActiveWorkbook.ActiveSheet
+        xlsheet.Unprotect()
     End Sub
 
     Private Sub btn_diemdanh_msteam_Click(sender As Object, e As RibbonControlEventArgs)

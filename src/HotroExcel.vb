@@ -4,7 +4,7 @@ Imports System.Text
 Partial Public Class HotroExcel
     Inherits Microsoft.Office.Tools.Ribbon.RibbonBase
 
-    Friend WithEvents btn_taikhoan_nganhang_tdn As Microsoft.Office.Tools.Ribbon.RibbonButton
+    Friend WithEvents btn_taikhoan_nganhang_quadevel As Microsoft.Office.Tools.Ribbon.RibbonButton
     Friend WithEvents btn_xeplop_10 As Microsoft.Office.Tools.Ribbon.RibbonButton
     Friend WithEvents btn_thongke_mauso As Microsoft.Office.Tools.Ribbon.RibbonButton
     Friend WithEvents btn_copy_diem_hk2 As Microsoft.Office.Tools.Ribbon.RibbonButton
