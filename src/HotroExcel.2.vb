@@ -93,7 +93,7 @@ Partial Public Class HotroExcel
                             ' Both bounds are inclusive, and every matching band overwrites AE, so
                             ' the last match wins where bands overlap. For example, a score of 8
                             ' with bands 6.5–8 and 8–10 gets the 8–10 remark.
-                            For k = 2 To r
+                            For k = 2 To r + 1
                                 If xlsheet.Range("AA" & i).Value >= xlsheet1.Range("A" & k).Value And xlsheet.Range("AA" & i).Value <= xlsheet1.Range("B" & k).Value Then
                                     xlsheet.Range("AE" & i).Value = xlsheet1.Range("C" & k).Value
                                 End If

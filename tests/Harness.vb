@@ -35,6 +35,7 @@ Public Class Harness
             App.Workbooks.Open(f)
         Next
         If files.Length = 0 Then App.Workbooks.Add()
+        Book = App.Workbooks.Cast(Of Excel.Workbook)().First()
         Addin = New Ho_tro_Excel.ThisAddIn(New Microsoft.Office.Tools.Excel.ApplicationFactory(), App)
         Addin.OnStartup()
         Ribbon = Addin.CreateRibbonObjects()(0)
@@ -42,30 +43,39 @@ Public Class Harness
         Answerer.Start()
     End Sub
 
-    ''' <summary>Writes a workbook of sheets (name, rows of values; "=..." is a formula) to the test folder.</summary>
-    Public Shared Function Book(name As String, ParamArray sheets As (Sheet As String, Rows As Object()())()) As String
+    ''' <summary>Writes a workbook to the test folder: per sheet, addresses each followed by a value ("=..." is a formula).</summary>
+    Public Shared Function MakeBook(name As String, ParamArray sheets As (Sheet As String, Cells As Object())()) As String
         Directory.CreateDirectory(Folder)
         Dim path = IO.Path.Combine(Folder, name)
         Using wb As New XLWorkbook()
             For Each s In sheets
                 Dim ws = wb.AddWorksheet(s.Sheet)
-                For r = 0 To s.Rows.Length - 1
-                    For c = 0 To s.Rows(r).Length - 1
-                        Dim v = s.Rows(r)(c)
-                        If v Is Nothing Then Continue For
-                        If TypeOf v Is String AndAlso CStr(v).StartsWith("=") Then
-                            ws.Cell(r + 1, c + 1).FormulaA1 = CStr(v).Substring(1)
-                        ElseIf TypeOf v Is String Then
-                            ws.Cell(r + 1, c + 1).Value = CStr(v)
-                        Else
-                            ws.Cell(r + 1, c + 1).Value = CDbl(v)
-                        End If
-                    Next
+                For i = 0 To s.Cells.Length - 1 Step 2
+                    Dim v = s.Cells(i + 1)
+                    If TypeOf v Is String AndAlso CStr(v).StartsWith("=") Then
+                        ws.Cell(CStr(s.Cells(i))).FormulaA1 = CStr(v).Substring(1)
+                    ElseIf TypeOf v Is String Then
+                        ws.Cell(CStr(s.Cells(i))).Value = CStr(v)
+                    Else
+                        ws.Cell(CStr(s.Cells(i))).Value = CDbl(v)
+                    End If
                 Next
             Next
             wb.SaveAs(path)
         End Using
         Return path
+    End Function
+
+    ''' <summary>The first workbook opened (or the new one).</summary>
+    Public ReadOnly Property Book As Excel.Workbook
+
+    ''' <summary>A cell's value on a sheet of the first workbook.</summary>
+    Public Function Value(sheet As Object, address As String) As Object
+        Return Book.Sheets(sheet).Range(address).Value
+    End Function
+
+    Public Function Values(sheet As Object, ParamArray addresses As String()) As Object()
+        Return addresses.Select(Function(a) Value(sheet, a)).ToArray()
     End Function
 
     Public Function Control(name As String) As RibbonButton
@@ -111,7 +121,16 @@ Public Class Harness
     ''' <summary>Types into the named boxes of a form and clicks its button; replies answer its dialogs.</summary>
     Public Sub Fill(form As Form, button As String, fields As (Name As String, Text As String)(), ParamArray answers As Object())
         For Each f In fields
-            form.Controls.Find(f.Name, True)(0).Text = f.Text
+            Dim box = form.Controls.Find(f.Name, True)(0)
+            If TypeOf box Is CheckBox Then
+                DirectCast(box, CheckBox).Checked = CBool(f.Text)
+            ElseIf TypeOf box Is RadioButton Then
+                DirectCast(box, RadioButton).Checked = CBool(f.Text)
+            ElseIf TypeOf box Is ComboBox Then
+                DirectCast(box, ComboBox).SelectedItem = f.Text
+            Else
+                box.Text = f.Text
+            End If
         Next
         Reply(answers)
         DirectCast(form.Controls.Find(button, True)(0), Button).PerformClick()
