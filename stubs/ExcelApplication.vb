@@ -102,7 +102,8 @@ Namespace Microsoft.Office.Interop.Excel
             If IO.Path.DirectorySeparatorChar = "/"c Then path = path.Replace("\"c, "/"c)
             path = IO.Path.GetFullPath(path)
             Dim book = app.Books.Find(Function(b) b.FullName = path)
-            If book Is Nothing Then book = New Workbook(app, New XLWorkbook(path), path)
+            ' Read from memory, so a workbook whose name ends in .xls still opens and its file stays free.
+            If book Is Nothing Then book = New Workbook(app, New XLWorkbook(New MemoryStream(File.ReadAllBytes(path))), path)
             book.Activate()
             Return book
         End Function
@@ -214,7 +215,9 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>Saves to its file; one never saved goes to the Documents folder under its name.</summary>
         Public Sub Save()
             If FullName = "" Then FullName = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), Name & ".xlsx")
-            Book.SaveAs(FullName)
+            Dim stream As New MemoryStream() ' ClosedXML reads a later save from it, so it stays open
+            Book.SaveAs(stream)
+            File.WriteAllBytes(FullName, stream.ToArray())
         End Sub
 
         ''' <summary>Closes without saving unless SaveChanges is True; another workbook becomes active.</summary>

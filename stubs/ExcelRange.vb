@@ -69,9 +69,16 @@ Namespace Microsoft.Office.Interop.Excel
             Return XL.CellsUsed(XLCellsUsedOptions.All)
         End Function
 
+        ''' <summary>The last row and column to visit: whole rows, columns or sheets stop at the used range.</summary>
         Private ReadOnly Property LastUsedRow As Integer
             Get
-                Return Math.Min(R2, Ws.UsedRange.R2)
+                Return If(R2 = MaxRow, Math.Max(R1, Ws.UsedRange.R2), R2)
+            End Get
+        End Property
+
+        Private ReadOnly Property LastUsedColumn As Integer
+            Get
+                Return If(C2 = MaxColumn, Math.Max(C1, Ws.UsedRange.C2), C2)
             End Get
         End Property
 
@@ -109,10 +116,9 @@ Namespace Microsoft.Office.Interop.Excel
 
         ''' <summary>Each cell, row by row.</summary>
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Dim lastRow = If(R2 - R1 > 10000, LastUsedRow, R2)
             Dim cells As New List(Of Range)
-            For r = R1 To lastRow
-                For c = C1 To C2
+            For r = R1 To LastUsedRow
+                For c = C1 To LastUsedColumn
                     cells.Add(New Range(Ws, r, c, r, c))
                 Next
             Next
@@ -215,8 +221,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' ---- copy and paste ----
 
         Private Function Snapshot(isCut As Boolean) As ClipData
-            Dim lastRow = If(kind = RangeKind.Cells, R2, LastUsedRow)
-            Dim lastCol = If(kind = RangeKind.Cells, C2, Math.Min(C2, Ws.UsedRange.C2))
+            Dim lastRow = LastUsedRow, lastCol = LastUsedColumn
             Dim data As New ClipData With {.Source = New Range(Ws, R1, C1, lastRow, lastCol), .IsCut = isCut}
             ReDim data.Cells(lastRow - R1, lastCol - C1)
             For r = R1 To lastRow
@@ -386,7 +391,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return Ws.Sheet.Row(R1).Height
             End Get
             Set(value As Double)
-                For r = R1 To If(kind = RangeKind.Rows, R2, Math.Min(R2, Math.Max(LastUsedRow, R1)))
+                For r = R1 To LastUsedRow
                     Ws.Sheet.Row(r).Height = value
                 Next
             End Set

@@ -61,7 +61,9 @@ Public Class Harness
                     End If
                 Next
             Next
-            wb.SaveAs(path)
+            Using stream = File.Create(path) ' a stream, so a name ending in .xls is written too
+                wb.SaveAs(stream)
+            End Using
         End Using
         Return path
     End Function
