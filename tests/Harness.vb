@@ -22,6 +22,7 @@ Public Class Harness
         ' The per-user folders that the add-in writes to are kept under the test folder.
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Folder, "config"))
         Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Path.Combine(Folder, "Desktop"))
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim templates = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Ho tro Excel")
         Directory.CreateDirectory(templates)
         For Each name In {"mauNX.xlsx", "mauNX_tieuhoc.xlsx"}
