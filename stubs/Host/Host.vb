@@ -48,18 +48,22 @@ Class HostWindow
         Controls.Add(grid)
         Controls.Add(left)
         Controls.Add(bar)
-        Dim tabs As New TabControl With {.Dock = DockStyle.Top, .Height = 110}
+        Dim tabs As New TabControl With {.Dock = DockStyle.Top, .Height = 170}
         For Each ribbon In ribbons
             For Each ribbonTab In ribbon.Tabs
                 Dim page As New TabPage(ribbonTab.Label)
                 Dim groups As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
                 For Each group In ribbonTab.Groups
-                    Dim strip As New ToolStrip With {.Dock = DockStyle.None, .AutoSize = True, .GripStyle = ToolStripGripStyle.Hidden, .Visible = group.Visible}
-                    strip.Items.Add(New ToolStripLabel(group.Label & ":") With {.Font = New Font(strip.Font, FontStyle.Bold)})
-                    For Each control In group.Items
-                        strip.Items.Add(Item(control, False))
+                    ' A strip per seven controls, so that wide groups wrap onto the next line.
+                    Dim strip As ToolStrip = Nothing
+                    For i = 0 To group.Items.Count - 1
+                        If i Mod 7 = 0 Then
+                            strip = New ToolStrip With {.Dock = DockStyle.None, .AutoSize = True, .GripStyle = ToolStripGripStyle.Hidden, .Visible = group.Visible}
+                            If i = 0 Then strip.Items.Add(New ToolStripLabel(group.Label & ":") With {.Font = New Font(strip.Font, FontStyle.Bold)})
+                            groups.Controls.Add(strip)
+                        End If
+                        strip.Items.Add(Item(group.Items(i), False))
                     Next
-                    groups.Controls.Add(strip)
                 Next
                 page.Controls.Add(groups)
                 tabs.TabPages.Add(page)
