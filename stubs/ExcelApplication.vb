@@ -117,12 +117,6 @@ Namespace Microsoft.Office.Interop.Excel
             Return book
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return app.Books.Count
-            End Get
-        End Property
-
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return app.Books.ToList().GetEnumerator()
         End Function

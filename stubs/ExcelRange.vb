@@ -377,19 +377,13 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         ''' <summary>Excel's centre (-4108) centres vertically too.</summary>
-        Public Property VerticalAlignment As Object
-            Get
-                Return If(First.Style.Alignment.Vertical = XLAlignmentVerticalValues.Center, XlHAlign.xlHAlignCenter, CObj(1))
-            End Get
+        Public WriteOnly Property VerticalAlignment As Object
             Set(value As Object)
                 XL.Style.Alignment.Vertical = If(CInt(value) = XlHAlign.xlHAlignCenter, XLAlignmentVerticalValues.Center, XLAlignmentVerticalValues.Bottom)
             End Set
         End Property
 
-        Public Property RowHeight As Double
-            Get
-                Return Ws.Sheet.Row(R1).Height
-            End Get
+        Public WriteOnly Property RowHeight As Double
             Set(value As Double)
                 For r = R1 To LastUsedRow
                     Ws.Sheet.Row(r).Height = value
@@ -397,10 +391,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property ColumnWidth As Double
-            Get
-                Return Ws.Sheet.Column(C1).Width
-            End Get
+        Public WriteOnly Property ColumnWidth As Double
             Set(value As Double)
                 For c = C1 To C2
                     Ws.Sheet.Column(c).Width = value
@@ -543,11 +534,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         ''' <summary>xlPatternNone clears the fill.</summary>
-        Public Property Pattern As Object
-            Get
-                Dim fill = rng.Ws.Sheet.Cell(rng.R1, rng.C1).Style.Fill
-                Return If(fill.PatternType = XLFillPatternValues.None, XlPattern.xlPatternNone, XlPattern.xlPatternSolid)
-            End Get
+        Public WriteOnly Property Pattern As Object
             Set(value As Object)
                 If CInt(value) = XlPattern.xlPatternNone Then
                     rng.ClearFill()
@@ -670,10 +657,7 @@ Namespace Microsoft.Office.Interop.Excel
             rng.Ws.Conditions.Insert(0, Me)
         End Sub
 
-        Public Property DupeUnique As XlDupeUnique
-            Get
-                Return dupe
-            End Get
+        Public WriteOnly Property DupeUnique As XlDupeUnique
             Set(value As XlDupeUnique)
                 dupe = value
                 Build()
@@ -694,10 +678,7 @@ Namespace Microsoft.Office.Interop.Excel
             Me.cond = cond
         End Sub
 
-        Public Property Pattern As Object
-            Get
-                Return If(cond.Solid, XlPattern.xlPatternSolid, XlPattern.xlPatternNone)
-            End Get
+        Public WriteOnly Property Pattern As Object
             Set(value As Object)
                 cond.Solid = CInt(value) <> XlPattern.xlPatternNone
                 cond.Build()

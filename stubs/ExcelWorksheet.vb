@@ -116,10 +116,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         ''' <summary>Setting False removes the filter and shows every row again.</summary>
-        Public Property AutoFilterMode As Boolean
-            Get
-                Return Sheet.Rows().Any(Function(r) r.IsHidden)
-            End Get
+        Public WriteOnly Property AutoFilterMode As Boolean
             Set(value As Boolean)
                 If Not value Then Sheet.Rows().Unhide()
             End Set
@@ -154,37 +151,25 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         ''' <summary>A percentage, or False to let FitToPagesTall and FitToPagesWide decide.</summary>
-        Public Property Zoom As Object
-            Get
-                Return setup.Scale
-            End Get
+        Public WriteOnly Property Zoom As Object
             Set(value As Object)
                 If Not TypeOf value Is Boolean Then setup.Scale = CInt(value)
             End Set
         End Property
 
-        Public Property FitToPagesTall As Integer
-            Get
-                Return setup.PagesTall
-            End Get
+        Public WriteOnly Property FitToPagesTall As Integer
             Set(value As Integer)
                 setup.PagesTall = value
             End Set
         End Property
 
-        Public Property FitToPagesWide As Integer
-            Get
-                Return setup.PagesWide
-            End Get
+        Public WriteOnly Property FitToPagesWide As Integer
             Set(value As Integer)
                 setup.PagesWide = value
             End Set
         End Property
 
-        Public Property Orientation As XlPageOrientation
-            Get
-                Return If(setup.PageOrientation = ClosedXML.Excel.XLPageOrientation.Landscape, XlPageOrientation.xlLandscape, XlPageOrientation.xlPortrait)
-            End Get
+        Public WriteOnly Property Orientation As XlPageOrientation
             Set(value As XlPageOrientation)
                 setup.PageOrientation = If(value = XlPageOrientation.xlLandscape, ClosedXML.Excel.XLPageOrientation.Landscape, ClosedXML.Excel.XLPageOrientation.Portrait)
             End Set

@@ -35,7 +35,7 @@ Public Class AdmissionTests
             Assert.Equal(12.0, h.Value(S, "AG3"))
             Assert.Equal({Yellow, Yellow, NoFill, Yellow, Yellow, NoFill, NoFill}, {Fill(h, S, "G2"), Fill(h, S, "N2"), Fill(h, S, "N3"), Fill(h, S, "C2"), Fill(h, S, "AI2"), Fill(h, S, "C3"), Fill(h, S, "AI3")})
             Assert.Equal(9.0, h.Book.Sheets(S).Range("A1").Font.Size)
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
             Assert.StartsWith("Đã trích xuất dữ liệu xong", h.Shown.Last())
         End Using
     End Sub

@@ -77,6 +77,12 @@ Public Class Harness
         Return Book.Sheets(sheet).Range(address).Value
     End Function
 
+    Public ReadOnly Property OpenBooks As Integer
+        Get
+            Return App.Workbooks.Cast(Of Excel.Workbook)().Count()
+        End Get
+    End Property
+
     Public Function Values(sheet As Object, ParamArray addresses As String()) As Object()
         Return addresses.Select(Function(a) Value(sheet, a)).ToArray()
     End Function

@@ -28,7 +28,7 @@ Public Class RemarkTests
             Assert.Equal(Remarks, Column(h, 1, remarkCol, firstRow))
             Assert.Equal(Remarks, Column(h, 2, remarkCol, firstRow))
             Assert.Equal("Chương trình hoàn tất. Thầy cô hãy kiểm tra lại nhé.", h.Shown.Last())
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
         End Using
     End Sub
 
@@ -97,7 +97,7 @@ Public Class RemarkTests
             Assert.Contains(CStr(written(0)), {"Hoàn thành tốt môn học.", "Nắm vững kiến thức môn học.", "Tích cực học môn học."})
             Assert.Contains(CStr(written(1)), {"Hoàn thành môn học.", "Biết làm bài môn học.", "Có cố gắng môn học."})
             Assert.Equal("Cần cố gắng hơn môn học.", written(3))
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
         End Using
     End Sub
 

@@ -199,7 +199,7 @@ Public Class SheetTests
             Dim table As Excel.Worksheet = h.App.ActiveWorkbook.Sheets("Table1")
             Dim rows = Enumerable.Range(1, 5).Select(Function(r) String.Join(",", {"A", "B", "C", "D"}.Select(Function(c) CStr(table.Range(c & r).Value)))).ToArray()
             Assert.Equal({"Môn,Mã đề,Câu,Đáp án", "1_LY,101,1,B", "2_HOA,101,1,C", "Toán,101,2,D", "1_LY,102,1,A"}, rows)
-            Assert.Equal(3, h.App.Workbooks.Count)
+            Assert.Equal(3, h.OpenBooks)
             Assert.StartsWith("Đã ghép đáp án xong", h.Shown.Last())
         End Using
     End Sub

@@ -13,7 +13,7 @@ Public Class SmasGraduationTests
             Dim ws As Excel.Worksheet = h.App.ActiveWorkbook.Sheets(1)
             Assert.Equal({12.0, 13.0, 4.0, ""}, {ws.Range("G7").Value, ws.Range("G8").Value, ws.Range("G9").Value, ws.Range("G10").Text})
             Assert.Equal({"Tuần 01: 04/09/2023*10/09/2023", "04/09/2023*10/09/2023", Nothing, Nothing}, {ws.Range("A3").Value, ws.Range("AA6").Value, ws.Range("H7").Value, ws.Range("H20").Value})
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
             Assert.NotEqual("lbg.xlsx", h.App.ActiveWorkbook.Name)
         End Using
     End Sub
@@ -49,7 +49,7 @@ Public Class SmasGraduationTests
             h.Click("btn_smarttest_to_nhapdiem")
             Dim wb = h.App.ActiveWorkbook
             Assert.Equal("nhapdiem.xlsx", wb.Name)
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
             Assert.Equal("TH", wb.ActiveSheet.Name)
             Dim data As Excel.Worksheet = wb.Sheets("DU LIEU")
             Assert.Equal({"001", "002", "003", 8.0, Nothing, 6.5}, {data.Range("A2").Value, data.Range("A3").Value, data.Range("A4").Value, data.Range("C2").Value, data.Range("C3").Value, data.Range("C4").Value})
@@ -85,7 +85,7 @@ Public Class SmasGraduationTests
             Assert.Equal({"Chi", "Bình", "An"}, Names(h))
             Assert.Equal({"12A1", "x1", "bo"}, h.Values("THONGTINCB", "E3", "D3", "AC5"))
             Assert.Equal(Excel.XlHAlign.xlHAlignCenter, h.Book.Sheets("THONGTINCB").Range("D3").HorizontalAlignment)
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
             Assert.StartsWith("Đã hoàn tất trích xuất", h.Shown.Last())
         End Using
     End Sub
@@ -97,7 +97,7 @@ Public Class SmasGraduationTests
             h.App.FileChooser = Function(title, multi) {source}
             h.Click("btn_trichxuat_danhsach_PDK")
             Assert.Equal({"Bình", "Chi", "An"}, Names(h))
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
         End Using
     End Sub
 
@@ -180,7 +180,7 @@ Public Class SmasGraduationTests
             Assert.Equal(Enumerable.Range(1, 12).Select(Function(i) CObj(CDbl(i))).ToArray(), got)
             Assert.Equal(32.0, h.Value(1, XLHelper.GetColumnLetterFromNumber(firstCol + 33) & "3"))
             Assert.Null(h.Value(1, XLHelper.GetColumnLetterFromNumber(firstCol + 1) & "2"))
-            Assert.Equal(1, h.App.Workbooks.Count)
+            Assert.Equal(1, h.OpenBooks)
         End Using
     End Sub
 
