@@ -135,7 +135,7 @@ Namespace Microsoft.Office.Tools.Ribbon
     End Class
 
     Public Class RibbonBase
-        Inherits Component
+        Inherits RibbonComponent
 
         Public Sub New(factory As RibbonFactory)
             Me.Factory = factory
@@ -144,20 +144,12 @@ Namespace Microsoft.Office.Tools.Ribbon
         Public ReadOnly Property Factory As RibbonFactory
         Public ReadOnly Property Tabs As New List(Of RibbonTab)
         Public Property RibbonType As String
-        Public Property Name As String
 
         Public Event Load As RibbonUIEventHandler
 
         ''' <summary>What the host does once the ribbon is created.</summary>
         Public Sub PerformLoad()
             RaiseEvent Load(Me, New RibbonUIEventArgs())
-        End Sub
-
-        Public Sub SuspendLayout()
-        End Sub
-        Public Sub ResumeLayout(Optional performLayout As Boolean = True)
-        End Sub
-        Public Sub PerformLayout()
         End Sub
     End Class
 End Namespace

@@ -6,18 +6,6 @@ Public Class AdmissionTests
     Private Const Yellow = 65535
     Private Const NoFill = 16777215
 
-    Private Shared Function Fill(h As Harness, sheet As Object, address As String) As Object
-        Return h.Book.Sheets(sheet).Range(address).Interior.Color
-    End Function
-
-    ''' <summary>Rows hidden on a sheet of the first workbook, read back from its saved file.</summary>
-    Private Shared Function HiddenRows(h As Harness, sheet As String, last As Integer) As Integer()
-        h.Book.Save()
-        Using wb As New XLWorkbook(h.Book.FullName)
-            Return Enumerable.Range(1, last).Where(Function(r) wb.Worksheet(sheet).Row(r).IsHidden).ToArray()
-        End Using
-    End Function
-
     <Fact>
     Public Sub ViettelDetailsCopiedAndChecked() ' T1
         Dim work = Harness.MakeBook("ts10.xlsx", ("Danh sach chi tiet", {"A1", "STT", "A2", 1, "AD2", "=Z2+AA2", "AG2", "=V2*2", "AW2", "=AG2+1", "AI2", "=IF(Z2>7,""giỏi"","""")"}))
@@ -33,7 +21,7 @@ Public Class AdmissionTests
             Assert.Equal({"HS01", "An", "Nữ", "Nam", 7.5, 6.0, 8.0}, h.Values(S, "B2", "C2", "D2", "D3", "V2", "V3", "Z2"))
             Assert.Equal({1.0, 1.0, 9.0, 15.0, 16.0, Nothing}, h.Values(S, "A2", "A3", "AD2", "AG2", "AW2", "A4"))
             Assert.Equal(12.0, h.Value(S, "AG3"))
-            Assert.Equal({Yellow, Yellow, NoFill, Yellow, Yellow, NoFill, NoFill}, {Fill(h, S, "G2"), Fill(h, S, "N2"), Fill(h, S, "N3"), Fill(h, S, "C2"), Fill(h, S, "AI2"), Fill(h, S, "C3"), Fill(h, S, "AI3")})
+            Assert.Equal({Yellow, Yellow, NoFill, Yellow, Yellow, NoFill, NoFill}, h.Fills(S, "G2", "N2", "N3", "C2", "AI2", "C3", "AI3"))
             Assert.Equal(9.0, h.Book.Sheets(S).Range("A1").Font.Size)
             Assert.Equal(1, h.OpenBooks)
             Assert.StartsWith("Đã trích xuất dữ liệu xong", h.Shown.Last())
@@ -87,7 +75,7 @@ Public Class AdmissionTests
             Assert.Equal({"M1", "M4", "M2", "M3"}, h.Values(S, "B2", "B3", "B4", "B5"))
             Assert.Equal({"x", "x", Nothing, Nothing}, h.Values(S, "G2", "G3", "G4", "G5"))
             Assert.Equal({"An01", "Chi03"}, h.Values(S, "F3", "F5"))
-            Assert.Equal({4, 5}, HiddenRows(h, S, 6))
+            Assert.Equal({4, 5}, h.HiddenRows(S, 6))
             Using wb As New XLWorkbook(h.Book.FullName)
                 Assert.Equal(XLConditionalFormatType.IsDuplicate, wb.Worksheet(S).ConditionalFormats.Single().ConditionalFormatType)
             End Using
@@ -100,7 +88,7 @@ Public Class AdmissionTests
         Using h As New Harness(Harness.MakeBook("chinhthuc.xlsx", ("DS", {"A1", "STT", "AR1", "Trạng thái", "A2", 1, "AR2", "Chờ xét duyệt", "A3", 2, "AR3", "Bị từ chối",
                                                                          "A4", 3, "AR4", "Hồ sơ đã được xét duyệt", "A5", 4, "AR5", "Hồ sơ đã bị hủy duyệt"})))
             h.Click("btn_loc_ho_so_ao")
-            Assert.Equal({3}, HiddenRows(h, "DS", 6))
+            Assert.Equal({3}, h.HiddenRows("DS", 6))
             Assert.StartsWith("Đã lọc bỏ hồ sơ", h.Shown.Last())
         End Using
     End Sub
@@ -135,8 +123,8 @@ Public Class AdmissionTests
         Using h As New Harness(Harness.MakeBook("loi.xlsx", ("DS", {"A1", "STT", "A2", 1, "B2", "An", "AF2", "sai ngày sinh", "A3", 2, "B3", "Bình"})))
             h.Book.Sheets(1).Range("D3").Interior.Color = Yellow
             h.Click("btn_tomau_hs_chua_loi")
-            Assert.Equal({Yellow, Yellow, Yellow, NoFill}, {Fill(h, 1, "B2"), Fill(h, 1, "C2"), Fill(h, 1, "AF2"), Fill(h, 1, "AE2")})
-            Assert.Equal({NoFill, NoFill}, {Fill(h, 1, "B3"), Fill(h, 1, "D3")})
+            Assert.Equal({Yellow, Yellow, Yellow, NoFill}, h.Fills(1, "B2", "C2", "AF2", "AE2"))
+            Assert.Equal({NoFill, NoFill}, h.Fills(1, "B3", "D3"))
             Assert.Equal("Đã tô màu HS có lỗi xong.", h.Shown.Last())
         End Using
     End Sub

@@ -77,6 +77,20 @@ Public Class Harness
         Return Book.Sheets(sheet).Range(address).Value
     End Function
 
+    ''' <summary>The fill colours of cells on a sheet of the first workbook (16777215 when none).</summary>
+    Public Function Fills(sheet As Object, ParamArray addresses As String()) As Object()
+        Return addresses.Select(Function(a) Book.Sheets(sheet).Range(a).Interior.Color).ToArray()
+    End Function
+
+    ''' <summary>The rows up to last hidden on a sheet of the first workbook, read back from its saved file.</summary>
+    Public Function HiddenRows(sheet As Object, last As Integer) As Integer()
+        Book.Save()
+        Using wb As New XLWorkbook(Book.FullName)
+            Dim ws = If(TypeOf sheet Is String, wb.Worksheet(CStr(sheet)), wb.Worksheet(CInt(sheet)))
+            Return Enumerable.Range(1, last).Where(Function(r) ws.Row(r).IsHidden).ToArray()
+        End Using
+    End Function
+
     Public ReadOnly Property OpenBooks As Integer
         Get
             Return App.Workbooks.Cast(Of Excel.Workbook)().Count()

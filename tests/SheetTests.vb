@@ -7,10 +7,6 @@ Public Class SheetTests
     Private Const Yellow = 65535
     Private Const NoFill = 16777215
 
-    Private Shared Function Fill(h As Harness, address As String) As Object
-        Return h.Book.Sheets(1).Range(address).Interior.Color
-    End Function
-
     Private Shared Sub SelectCells(h As Harness, address As String)
         h.Book.Sheets(1).Range(address).Select()
     End Sub
@@ -20,8 +16,8 @@ Public Class SheetTests
         Using h As New Harness(Harness.MakeBook("blank.xlsx", ("S", {"A1", 1, "B2", "x"})))
             SelectCells(h, "A1:B2")
             h.Click("btn_color_blank")
-            Assert.Equal({NoFill, Yellow, Yellow, NoFill}, {Fill(h, "A1"), Fill(h, "B1"), Fill(h, "A2"), Fill(h, "B2")})
-            Assert.Equal(NoFill, Fill(h, "C1"))
+            Assert.Equal({NoFill, Yellow, Yellow, NoFill}, h.Fills(1, "A1", "B1", "A2", "B2"))
+            Assert.Equal({NoFill}, h.Fills(1, "C1"))
         End Using
     End Sub
 
@@ -30,7 +26,7 @@ Public Class SheetTests
         Using h As New Harness(Harness.MakeBook("text.xlsx", ("S", {"A1", "vắng", "A2", "có", "A3", "vắng", "A4", "vắng mặt"})))
             SelectCells(h, "A1:A3")
             h.Click("btn_to_mau_o_chua_text", "vắng")
-            Assert.Equal({Yellow, NoFill, Yellow, NoFill}, {Fill(h, "A1"), Fill(h, "A2"), Fill(h, "A3"), Fill(h, "A4")})
+            Assert.Equal({Yellow, NoFill, Yellow, NoFill}, h.Fills(1, "A1", "A2", "A3", "A4"))
             Assert.Equal("Công việc hoàn tất.", h.Shown.Last())
         End Using
     End Sub
@@ -40,7 +36,7 @@ Public Class SheetTests
         Using h As New Harness(Harness.MakeBook("eight.xlsx", ("S", {"A1", 8, "A2", 7.9, "A4", 10})))
             SelectCells(h, "A1:A4")
             h.Click("btn_to_mau_tren_8")
-            Assert.Equal({Yellow, NoFill, NoFill, Yellow}, {Fill(h, "A1"), Fill(h, "A2"), Fill(h, "A3"), Fill(h, "A4")})
+            Assert.Equal({Yellow, NoFill, NoFill, Yellow}, h.Fills(1, "A1", "A2", "A3", "A4"))
         End Using
     End Sub
 
@@ -98,23 +94,15 @@ Public Class SheetTests
             h.Click("btn_loc_in")
             Dim form = h.Form(Of Ho_tro_Excel.Frm_Loc_In)()
             h.Fill(form, "btn_Loc", {("txtbox_dk", "KH"), ("txtbox_start", "1"), ("txtbox_end", "3")}, DialogResult.No, DialogResult.Yes, DialogResult.Cancel)
-            Assert.Equal({2, 4, 5}, HiddenRows(h, book))
+            Assert.Equal({2, 4, 5}, h.HiddenRows(1, 6))
             h.Fill(form, "btn_huyloc", {})
-            Assert.Empty(HiddenRows(h, book))
+            Assert.Empty(h.HiddenRows(1, 6))
             h.Fill(form, "btn_loc_in", {("txtbox_end", "2")}, DialogResult.No, DialogResult.Yes)
             Dim printed = File.ReadAllLines(Path.Combine(Harness.Folder, "loc.print.txt"))
             Assert.Equal({"== S ==", "Tên" & vbTab & "Lớp", "Bình" & vbTab & "KH2"}, printed)
             Assert.False(form.Visible)
         End Using
     End Sub
-
-    ''' <summary>The rows the filter hides, read back from the saved file.</summary>
-    Private Shared Function HiddenRows(h As Harness, book As String) As Integer()
-        h.Book.Save()
-        Using wb As New XLWorkbook(book)
-            Return Enumerable.Range(1, 6).Where(Function(r) wb.Worksheet(1).Row(r).IsHidden).ToArray()
-        End Using
-    End Function
 
     <Fact>
     Public Sub SplitNamesIntoANewColumn() ' U8
