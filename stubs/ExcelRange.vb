@@ -52,7 +52,7 @@ Namespace Microsoft.Office.Interop.Excel
             Return New Range(ws, first.RowNumber, first.ColumnNumber, last.RowNumber, last.ColumnNumber)
         End Function
 
-        Private ReadOnly Property XL As IXLRange
+        Friend ReadOnly Property XL As IXLRange
             Get
                 Return Ws.Sheet.Range(R1, C1, R2, C2)
             End Get
@@ -63,11 +63,6 @@ Namespace Microsoft.Office.Interop.Excel
                 Return Ws.Sheet.Cell(R1, C1)
             End Get
         End Property
-
-        ''' <summary>The cells of the range that exist in the sheet, row by row (an empty sheet has none).</summary>
-        Private Function Existing() As IEnumerable(Of IXLCell)
-            Return XL.CellsUsed(XLCellsUsedOptions.All)
-        End Function
 
         ''' <summary>The last row and column to visit: whole rows, columns or sheets stop at the used range.</summary>
         Private ReadOnly Property LastUsedRow As Integer
@@ -516,14 +511,10 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Friend Sub ClearFill()
-            For Each cell In Existing()
+            For Each cell In XL.CellsUsed(XLCellsUsedOptions.All)
                 cell.Style.Fill.SetPatternType(XLFillPatternValues.None)
             Next
         End Sub
-
-        Friend Function XLRange() As IXLRange
-            Return XL
-        End Function
     End Class
 
     Public Class Interior
@@ -539,7 +530,7 @@ Namespace Microsoft.Office.Interop.Excel
                 If CInt(value) = XlPattern.xlPatternNone Then
                     rng.ClearFill()
                 Else
-                    rng.XLRange().Style.Fill.PatternType = XLFillPatternValues.Solid
+                    rng.XL.Style.Fill.PatternType = XLFillPatternValues.Solid
                 End If
             End Set
         End Property
@@ -556,7 +547,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(value As Object)
                 Dim bgr = CInt(value)
-                rng.XLRange().Style.Fill.SetPatternType(XLFillPatternValues.Solid).Fill.SetBackgroundColor(XLColor.FromArgb(bgr And 255, (bgr >> 8) And 255, (bgr >> 16) And 255))
+                rng.XL.Style.Fill.SetPatternType(XLFillPatternValues.Solid).Fill.SetBackgroundColor(XLColor.FromArgb(bgr And 255, (bgr >> 8) And 255, (bgr >> 16) And 255))
             End Set
         End Property
     End Class
@@ -647,7 +638,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend Sub Build()
             If format IsNot Nothing Then rng.Ws.Sheet.ConditionalFormats.Remove(Function(f) f Is format)
-            Dim style = If(dupe = XlDupeUnique.xlDuplicate, rng.XLRange().AddConditionalFormat().WhenIsDuplicate(), rng.XLRange().AddConditionalFormat().WhenIsUnique())
+            Dim style = If(dupe = XlDupeUnique.xlDuplicate, rng.XL.AddConditionalFormat().WhenIsDuplicate(), rng.XL.AddConditionalFormat().WhenIsUnique())
             If Solid Then style.Fill.SetBackgroundColor(XLColor.FromArgb(255, 199, 206))
             format = rng.Ws.Sheet.ConditionalFormats.Last()
         End Sub
