@@ -138,11 +138,13 @@ Namespace Microsoft.Office.Interop.Excel
             If value Is Nothing OrElse (TypeOf value Is String AndAlso CStr(value) = "") Then
                 cell.Clear(XLClearOptions.Contents)
             ElseIf TypeOf value Is String Then
-                Dim s = CStr(value)
+                Dim s = CStr(value), number As Double
                 If s.StartsWith("=") Then
                     cell.FormulaA1 = s.Substring(1)
                 ElseIf s.StartsWith("'") Then
                     cell.Value = s.Substring(1)
+                ElseIf Double.TryParse(s, Globalization.NumberStyles.Float, Nothing, number) AndAlso Not Double.IsNaN(number) AndAlso Not Double.IsInfinity(number) Then
+                    cell.Value = number
                 Else
                     cell.Value = s
                 End If
@@ -158,7 +160,8 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>
         ''' Nothing for an empty cell, Double, String, Boolean or Date. Setting a string that starts
         ''' with "=" sets a formula (shifted for each cell of a larger range), "'" keeps the rest as
-        ''' text, "" empties; one value fills every cell.
+        ''' text, "" empties; one that reads as a number is stored as one, as typed input is; one
+        ''' value fills every cell.
         ''' </summary>
         Public Property Value As Object
             Get

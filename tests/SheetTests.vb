@@ -116,16 +116,16 @@ Public Class SheetTests
     End Sub
 
     <Fact>
-    Public Sub CaseButtonsLeaveFormulasAlone() ' U9
-        Using h As New Harness(Harness.MakeBook("case.xlsx", ("S", {"A1", "hà nội", "A2", "=B2", "B2", "abc", "A3", "tRẦN đức"})))
-            SelectCells(h, "A1:A3")
+    Public Sub CaseButtonsLeaveFormulasAndNumbersAlone() ' U9
+        Using h As New Harness(Harness.MakeBook("case.xlsx", ("S", {"A1", "hà nội", "A2", "=B2", "B2", "abc", "A3", "tRẦN đức", "A4", 12})))
+            SelectCells(h, "A1:A4")
             h.Click("btn_convert_in_hoa_toan_bo")
             Assert.Equal({"HÀ NỘI", "abc", "TRẦN ĐỨC"}, h.Values(1, "A1", "A2", "A3"))
             Assert.True(h.Book.Sheets(1).Range("A2").HasFormula)
             h.Click("btn_convert_in_hoa_dau_tu")
             Assert.Equal({"Hà Nội", "Trần Đức"}, h.Values(1, "A1", "A3"))
             h.Click("btn_convert_in_thuong")
-            Assert.Equal({"hà nội", "trần đức"}, h.Values(1, "A1", "A3"))
+            Assert.Equal({"hà nội", "trần đức", 12.0}, h.Values(1, "A1", "A3", "A4"))
         End Using
     End Sub
 
