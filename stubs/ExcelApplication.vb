@@ -7,7 +7,8 @@ Imports ClosedXML.Excel
 Namespace Microsoft.Office.Interop.Excel
     Public Class Application
         Friend ReadOnly Books As New List(Of Workbook)
-        Friend ActiveBook As Workbook
+        ''' <summary>The open workbooks, the most recently active last.</summary>
+        Friend ReadOnly Recent As New List(Of Workbook)
         ''' <summary>What Copy() or Cut() left for Paste, PasteSpecial and Insert.</summary>
         Friend Clip As ClipData
         ''' <summary>What CopyPicture() left for Worksheet.Paste.</summary>
@@ -25,6 +26,12 @@ Namespace Microsoft.Office.Interop.Excel
         Public ReadOnly Property Workbooks As Workbooks
             Get
                 Return New Workbooks(Me)
+            End Get
+        End Property
+
+        Friend ReadOnly Property ActiveBook As Workbook
+            Get
+                Return Recent.LastOrDefault()
             End Get
         End Property
 
@@ -203,7 +210,8 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Public Sub Activate()
-            App.ActiveBook = Me
+            App.Recent.Remove(Me)
+            App.Recent.Add(Me)
         End Sub
 
         ''' <summary>Saves to its file; one never saved goes to the Documents folder under its name.</summary>
@@ -214,11 +222,11 @@ Namespace Microsoft.Office.Interop.Excel
             File.WriteAllBytes(FullName, stream.ToArray())
         End Sub
 
-        ''' <summary>Closes without saving unless SaveChanges is True; another workbook becomes active.</summary>
+        ''' <summary>Closes without saving unless SaveChanges is True; the one active before it becomes active.</summary>
         Public Sub Close(Optional SaveChanges As Object = False)
             If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) Then Save()
             App.Books.Remove(Me)
-            If App.ActiveBook Is Me Then App.ActiveBook = App.Books.LastOrDefault()
+            App.Recent.Remove(Me)
             Book.Dispose()
         End Sub
     End Class

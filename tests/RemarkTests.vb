@@ -53,12 +53,14 @@ Public Class RemarkTests
     End Sub
 
     <Fact>
-    Public Sub VnEduUsesTheColumnsItsHeaderNames() ' R2
+    Public Sub VnEduUsesTheColumnsItsHeaderNames() ' R2, the grade book active among two
         Dim moved = Students(8, "J", Scores).Concat({"K6", "Nhận xét"}).ToArray()
-        Using h As New Harness(Harness.MakeBook("vnedu.xlsx", ("Lop 6A", Students(8, "K", Scores)), ("Lop 6B", moved)))
+        Using h As New Harness(Harness.MakeBook("vnedu.xlsx", ("Lop 6A", Students(8, "K", Scores)), ("Lop 6B", moved)), Harness.MakeBook("other.xlsx", ("S", {"K8", 9})))
+            h.Book.Activate()
             h.Click("btn_nhanxet_VnEdu", DialogResult.Yes)
             Assert.Equal(Remarks, Column(h, 1, "L", 8))
             Assert.Equal(Remarks, Column(h, 2, "K", 8))
+            Assert.Same(h.Book, h.App.ActiveWorkbook)
         End Using
     End Sub
 
