@@ -192,7 +192,11 @@ Namespace Microsoft.Office.Interop.Excel
             target = Rng
         End Sub
 
+        ''' <summary>As Excel's, it fails when a key lies outside the range it sorts.</summary>
         Public Sub Apply()
+            If SortFields.Keys.Any(Function(k) k.Key.R1 < target.R1 OrElse k.Key.R2 > target.R2 OrElse k.Key.C1 < target.C1 OrElse k.Key.C1 > target.C2) Then
+                Throw New InvalidOperationException("The sort reference is not valid.")
+            End If
             target.SortRows(SortFields.Keys.Select(Function(k) (k.Key.C1, k.Order = XlSortOrder.xlDescending)).ToList(), Header)
         End Sub
     End Class
