@@ -19,6 +19,11 @@ Public Class Frm_SMAS_TH
         Dim rdn_bth As Integer
         Dim rdng As New Random()
         myapp = Globals.ThisAddIn.Application
+        ' The subject names the template's sheet, so without one nothing can be done.
+        If combo_monhoc.SelectedItem Is Nothing Then
+            MsgBox("Thầy (cô) hãy chọn môn học.", 0, "Thông báo")
+            Exit Sub
+        End If
         Dim tlbop As String
         ' 276 is Yes/No buttons with a critical icon and No as the default button; 6 is the Yes
         ' reply.
@@ -38,7 +43,7 @@ Public Class Frm_SMAS_TH
                 worksheet_doc = workbook_doc.Sheets(i_sheet)
                 Dim a As String
 
-                ' Pupil rows start at row 11 and end at the first empty cell in column A, where
+                ' Pupil rows start at row 11 and end above the first empty cell in column A, where
                 ' i_slhs stops.
                 i_slhs = 11
                 a = workbook_doc.Sheets(i_sheet).Range("A" + CStr(i_slhs)).Value
@@ -47,7 +52,7 @@ Public Class Frm_SMAS_TH
                     i_slhs += 1
                     a = workbook_doc.Sheets(i_sheet).Range("A" + CStr(i_slhs)).Value
                 Loop
-                i_slnx = i_slhs
+                i_slnx = i_slhs - 1
                 If combo_monhoc.SelectedItem = "Tiếng Việt" Then
                     monhoc_code = "TIENGVIET"
                 End If
@@ -91,11 +96,12 @@ Public Class Frm_SMAS_TH
                         ' This stays in force for the rest of the procedure, so a failing cell is
                         ' skipped without notice and the loop goes on.
                         On Error Resume Next
-                        If Not worksheet_doc.Range("G" + CStr(i_nx)).Value = "" Then
+                        ' A grade that is not a number, such as a note, gets no comment.
+                        If IsNumeric(worksheet_doc.Range("G" + CStr(i_nx)).Value) Then
                             For i_slhs = 2 To 10
                                 ' The grade is compared with template cells A2 to A10; if several
                                 ' match, the last match's comment is the one kept.
-                                If worksheet_doc.Range("G" + CStr(i_nx)).Value =
+                                If IsNumeric(worksheet_data.Range("A" + CStr(i_slhs)).Value) AndAlso worksheet_doc.Range("G" + CStr(i_nx)).Value =
                                 worksheet_data.Range("A" + CStr(i_slhs)).Value Then
                                     worksheet_doc.Range("H" + CStr(i_nx)).Value = worksheet_data.Range("B" + CStr(i_slhs)).Value
 
@@ -108,16 +114,19 @@ Public Class Frm_SMAS_TH
                         On Error Resume Next
                         If Not worksheet_doc.Range("E" + CStr(i_nx)).Value = "" Then
                             ' Random.Next excludes its upper bound, so H picks template row 2 to
-                            ' 4, T picks row 6 to 8, and C always gets row 10.
-                            If worksheet_doc.Range("E" + CStr(i_nx)).Value = "H" Then rdn_bth = rdng.Next(2, 5)
-                            If worksheet_doc.Range("E" + CStr(i_nx)).Value = "T" Then rdn_bth = rdng.Next(6, 9)
-                            If worksheet_doc.Range("E" + CStr(i_nx)).Value = "C" Then rdn_bth = rdng.Next(10, 11)
-                            worksheet_doc.Range("F" + CStr(i_nx)).Value = worksheet_data.Range("B" + CStr(rdn_bth)).Value
+                            ' 4, T picks row 6 to 8, and C always gets row 10. Any other level
+                            ' leaves rdn_bth 0 and the pupil without a comment.
+                            rdn_bth = 0
+                            If worksheet_doc.Range("E" + CStr(i_nx)).Text = "H" Then rdn_bth = rdng.Next(2, 5)
+                            If worksheet_doc.Range("E" + CStr(i_nx)).Text = "T" Then rdn_bth = rdng.Next(6, 9)
+                            If worksheet_doc.Range("E" + CStr(i_nx)).Text = "C" Then rdn_bth = rdng.Next(10, 11)
+                            If rdn_bth > 0 Then worksheet_doc.Range("F" + CStr(i_nx)).Value = worksheet_data.Range("B" + CStr(rdn_bth)).Value
 
                         End If
                     Next
                 End If
             Next
+            workbook_data.Close()
             Me.Close()
             MsgBox("Chương trình đã khởi tạo nhận xét ban đầu xong. Thầy cô vui lòng kiểm tra và bổ sung nhé.", 0, "Thông báo")
 

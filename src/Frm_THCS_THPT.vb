@@ -21,6 +21,13 @@ Public Class Frm_THCS_THPT
         Dim rd As New Random
 
         x = Globals.ThisAddIn.Application
+        ' The first row must be a number and both columns letters, such as 7, D and E, and at most
+        ' one box may be ticked; otherwise the cells read below are not the ones meant.
+        If Not IsNumeric(txtbox_hs_fisrt.Text) Or txtbox_dtb.Text = "" Or txtbox_dtb.Text Like "*[!A-Za-z]*" Or txtbox_nx.Text = "" Or
+            txtbox_nx.Text Like "*[!A-Za-z]*" Or (cbox_nxtieuhoc_by_diem.Checked And cbox_nxtieuhoc_by_danhgia.Checked) Then
+            MsgBox("Thầy (cô) hãy nhập dòng đầu bằng số, cột điểm và cột nhận xét bằng chữ cái, và chọn nhiều nhất một ô.", vbOKOnly, "Thông báo")
+            Exit Sub
+        End If
         Dim permit_msg As String = "Các sheet đang chọn phải có số cột điểm TX giống nhau. Thầy (cô) có muốn tiếp tục?"
         Dim permit_stl As String = vbYesNo Or vbCritical Or vbDefaultButton2
         Dim permit_title As String = "Thông báo"
@@ -30,8 +37,7 @@ Public Class Frm_THCS_THPT
 
             wb = x.ActiveWorkbook
 
-            ' The three modes are mutually exclusive. If both boxes are checked, no branch runs,
-            ' yet the completion message is still shown.
+            ' The three modes are mutually exclusive; both boxes ticked was refused above.
             If cbox_nxtieuhoc_by_danhgia.Checked = False And cbox_nxtieuhoc_by_diem.Checked = False Then
                 NXwb = x.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
                 NXsheet = NXwb.Worksheets("nxtrunghoc")
@@ -48,26 +54,29 @@ Public Class Frm_THCS_THPT
                 For Each ws In x.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
                     tx = txtbox_hs_fisrt.Text
                     cmth = ws.Range("A" & tx).Value 'cmth: cột mã thông hiệu (kiểm tra xem là coi đã hết danh sách học sinh hay chưa)
-                    ' Column A is scanned down to its first empty cell; tx ends on that empty row.
+                    ' Column A is scanned down to its first empty cell; tx ends on that empty row,
+                    ' which is below the list and is not visited.
                     Do While cmth <> ""
                         'Based on Row of first student'name (txtbox_hs_fisrt.Text) in excel file
                         'count total number of student base on first student'name
                         tx = tx + 1
                         cmth = ws.Range("A" & tx).Value
                     Loop
-                    tx_rowsend = tx
+                    tx_rowsend = tx - 1
 
                     For tx = txtbox_hs_fisrt.Text To tx_rowsend     'Duyệt qua từng dòng dữ liệu trong sheet, tính từ "tx"
                         'Tìm row tương ứng trong mauNX.xlsx
                         On Error Resume Next
-                        If ws.Range(txtbox_dtb.Text & tx).Value <> "" Then
+                        ' Only numbers are compared: an error in an If condition would run its body
+                        ' under Resume Next, so a note such as "vắng" gets no comment.
+                        If IsNumeric(ws.Range(txtbox_dtb.Text & tx).Value) Then
                             ' capnx is the last used row minus one, so rows 2 to capnx+1 cover
                             ' every template row below the header. For example, last row 12 gives
                             ' capnx 11, and rows 2 to 12 are scanned.
                             For adr_tim_nx = 2 To capnx + 1
                                 ' There is no Exit For, so when score ranges overlap, the last
                                 ' matching template row is the one written.
-                                If ws.Range(txtbox_dtb.Text & tx).Value >= NXsheet.Range("A" & adr_tim_nx).Value And ws.Range(txtbox_dtb.Text & tx).Value <= NXsheet.Range("B" & adr_tim_nx).Value Then
+                                If IsNumeric(NXsheet.Range("A" & adr_tim_nx).Value) AndAlso IsNumeric(NXsheet.Range("B" & adr_tim_nx).Value) AndAlso (ws.Range(txtbox_dtb.Text & tx).Value >= NXsheet.Range("A" & adr_tim_nx).Value And ws.Range(txtbox_dtb.Text & tx).Value <= NXsheet.Range("B" & adr_tim_nx).Value) Then
                                     ws.Range(txtbox_nx.Text & tx).Value = NXsheet.Range("C" & adr_tim_nx).Value      'Nhập nhận xét vào sheet đang chọn
                                 End If
                             Next
@@ -99,14 +108,14 @@ Public Class Frm_THCS_THPT
                         tx = tx + 1
                         cmth = ws.Range("A" & tx).Value
                     Loop
-                    tx_rowsend = tx
+                    tx_rowsend = tx - 1
 
                     For tx = txtbox_hs_fisrt.Text To tx_rowsend     'Duyệt qua từng dòng dữ liệu trong sheet, tính từ "tx"
                         'Tìm row tương ứng trong mauNX.xlsx
                         On Error Resume Next
-                        If ws.Range(txtbox_dtb.Text & tx).Value <> "" Then
+                        If IsNumeric(ws.Range(txtbox_dtb.Text & tx).Value) Then
                             For adr_tim_nx = 2 To capnx + 1
-                                If ws.Range(txtbox_dtb.Text & tx).Value = NXsheet.Range("A" & adr_tim_nx).Value Then
+                                If IsNumeric(NXsheet.Range("A" & adr_tim_nx).Value) AndAlso ws.Range(txtbox_dtb.Text & tx).Value = NXsheet.Range("A" & adr_tim_nx).Value Then
                                     ws.Range(txtbox_nx.Text & tx).Value = NXsheet.Range("B" & adr_tim_nx).Value      'Nhập nhận xét vào sheet đang chọn
                                 End If
                             Next
@@ -132,25 +141,26 @@ Public Class Frm_THCS_THPT
                         tx = tx + 1
                         cmth = ws.Range("A" & tx).Value
                     Loop
-                    ' Unlike the other two modes, this stops at the last row whose column A is
+                    ' As in the other two modes, this stops at the last row whose column A is
                     ' non-empty, so the first blank row is not visited.
                     tx_rowsend = tx - 1
 
                     For tx = txtbox_hs_fisrt.Text To tx_rowsend     'Duyệt qua từng dòng dữ liệu trong sheet, tính từ "tx"
-                        If ws.Range(txtbox_dtb.Text & tx).Value = "H" Then
+                        rd_cert = 0
+                        If ws.Range(txtbox_dtb.Text & tx).Text = "H" Then
                             ' Random.Next excludes its upper bound, so H picks phrase rows 2 to 4,
                             ' T picks rows 6 to 8, and C always picks row 10.
                             rd_cert = rd.Next(2, 5)
                         End If
-                        If ws.Range(txtbox_dtb.Text & tx).Value = "T" Then
+                        If ws.Range(txtbox_dtb.Text & tx).Text = "T" Then
                             rd_cert = rd.Next(6, 9)
                         End If
-                        If ws.Range(txtbox_dtb.Text & tx).Value = "C" Then
+                        If ws.Range(txtbox_dtb.Text & tx).Text = "C" Then
                             rd_cert = rd.Next(10, 11)
                         End If
-                        ' If the cell is not H, T or C, rd_cert keeps the row picked for an
-                        ' earlier student.
-                        ws.Range(txtbox_nx.Text & tx).Value = NXsheet.Range("B" & rd_cert).Value
+                        ' If the cell is not H, T or C, rd_cert stays 0 and the student gets no
+                        ' comment.
+                        If rd_cert > 0 Then ws.Range(txtbox_nx.Text & tx).Value = NXsheet.Range("B" & rd_cert).Value
                     Next
                 Next
 

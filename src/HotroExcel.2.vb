@@ -83,18 +83,19 @@ Partial Public Class HotroExcel
                     i += 1
                     stt = xlsheet.Range("A" & i).Value
                 Loop
-                j = i
+                j = i - 1
 
                 For i = 7 To j
                     ' A failed comparison or assignment skips that statement and the loop goes on;
-                    ' this stays in force for the rest of the procedure.
+                    ' this stays in force for the rest of the procedure. A failed If condition
+                    ' would run its body, so only numbers are compared.
                     On Error Resume Next
-                        If xlsheet.Range("AA" & i).Value <> "" Then
+                        If IsNumeric(xlsheet.Range("AA" & i).Value) Then
                             ' Both bounds are inclusive, and every matching band overwrites AE, so
                             ' the last match wins where bands overlap. For example, a score of 8
                             ' with bands 6.5–8 and 8–10 gets the 8–10 remark.
                             For k = 2 To r + 1
-                                If xlsheet.Range("AA" & i).Value >= xlsheet1.Range("A" & k).Value And xlsheet.Range("AA" & i).Value <= xlsheet1.Range("B" & k).Value Then
+                                If IsNumeric(xlsheet1.Range("A" & k).Value) AndAlso IsNumeric(xlsheet1.Range("B" & k).Value) AndAlso (xlsheet.Range("AA" & i).Value >= xlsheet1.Range("A" & k).Value And xlsheet.Range("AA" & i).Value <= xlsheet1.Range("B" & k).Value) Then
                                     xlsheet.Range("AE" & i).Value = xlsheet1.Range("C" & k).Value
                                 End If
                             Next k
@@ -185,13 +186,13 @@ Partial Public Class HotroExcel
                     i += 1
                     stt = xlsheet.Range("A" & i).Value
                 Loop
-                j = i
+                j = i - 1
 
                 For i = 8 To j
                     On Error Resume Next
-                    If xlsheet.Range(vnedu & i).Value <> "" Then
+                    If IsNumeric(xlsheet.Range(vnedu & i).Value) Then
                         For k = 2 To r
-                            If xlsheet.Range(vnedu & i).Value >= xlsheet1.Range("A" & k).Value And xlsheet.Range(vnedu & i).Value <= xlsheet1.Range("B" & k).Value Then
+                            If IsNumeric(xlsheet1.Range("A" & k).Value) AndAlso IsNumeric(xlsheet1.Range("B" & k).Value) AndAlso (xlsheet.Range(vnedu & i).Value >= xlsheet1.Range("A" & k).Value And xlsheet.Range(vnedu & i).Value <= xlsheet1.Range("B" & k).Value) Then
                                 xlsheet.Range(vnedu2 & i).Value = xlsheet1.Range("C" & k).Value
                             End If
                         Next k

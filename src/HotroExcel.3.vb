@@ -53,21 +53,21 @@ Partial Public Class HotroExcel
                     row = row + 1
                     value = ws.Range("A" & row).Value
                 Loop
-                ' This is the first row from 8 down with an empty column A. The loop below runs up
+                ' This is the last row from 8 down before an empty column A. The loop below runs up
                 ' to and including it.
-                lastrow2 = row
+                lastrow2 = row - 1
 
                 For row = 8 To lastrow2
                     ' From here on, a failing read or comparison is skipped and the next statement
-                    ' runs.
+                    ' runs; a failing If condition would run its body, so only numbers are compared.
                     On Error Resume Next
-                    ' Rows with no score in column J get no comment.
-                    If ws.Range("J" & row).Value <> "" Then
+                    ' Rows with no score in column J, or text there, get no comment.
+                    If IsNumeric(ws.Range("J" & row).Value) Then
                         For col = 2 To lastrow1
 
                             ' Both bounds are inclusive. If ranges overlap, the last matching
                             ' template row wins because it writes over earlier matches.
-                            If (ws.Range("J" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("J" & row).Value <= wsNX.Range("B" & col).Value) Then
+                            If IsNumeric(wsNX.Range("A" & col).Value) AndAlso IsNumeric(wsNX.Range("B" & col).Value) AndAlso (ws.Range("J" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("J" & row).Value <= wsNX.Range("B" & col).Value) Then
                                 ws.Range("E" & row).Value = wsNX.Range("C" & col).Value
                                 ws.Range("F" & row).Value = wsNX.Range("D" & col).Value
                             End If
@@ -126,14 +126,14 @@ Partial Public Class HotroExcel
                     row = row + 1
                     value = ws.Range("A" & row).Value
                 Loop
-                lastrow2 = row
+                lastrow2 = row - 1
 
                 For row = 7 To lastrow2
                     On Error Resume Next
-                    If ws.Range("F" & row).Value <> "" Then
+                    If IsNumeric(ws.Range("F" & row).Value) Then
                         For col = 2 To lastrow1
 
-                            If (ws.Range("F" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("F" & row).Value <= wsNX.Range("B" & col).Value) Then
+                            If IsNumeric(wsNX.Range("A" & col).Value) AndAlso IsNumeric(wsNX.Range("B" & col).Value) AndAlso (ws.Range("F" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("F" & row).Value <= wsNX.Range("B" & col).Value) Then
                                 ws.Range("I" & row).Value = wsNX.Range("C" & col).Value
                             End If
                         Next

@@ -64,16 +64,17 @@ Partial Public Class HotroExcel
                     dong = dong + 1
                     ten = xlWS_tonghop.Range("A" & CStr(dong)).Value
                 Loop
-                dong_cuoi = dong
+                dong_cuoi = dong - 1
                 For dong = 8 To dong_cuoi
                     ' From here to the end of the procedure, a cell whose read or comparison
-                    ' raises an error does not stop the loops.
+                    ' raises an error does not stop the loops. A failing If condition would run
+                    ' its body, so only numbers are compared.
                     On Error Resume Next
-                    If xlWS_tonghop.Range("E" & CStr(dong)).Value <> "" Then
+                    If IsNumeric(xlWS_tonghop.Range("E" & CStr(dong)).Value) Then
                         For dong_dem = 2 To dong_cuoi_tong_hop
                             ' Every template row whose range contains the score writes column F,
                             ' so where ranges overlap the lowest matching template row wins.
-                            If (xlWS_tonghop.Range("E" & CStr(dong)).Value >= xlWS_mau.Range("A" & CStr(dong_dem)).Value And xlWS_tonghop.Range("E" & CStr(dong)).Value <= xlWS_mau.Range("B" & CStr(dong_dem)).Value) Then
+                            If IsNumeric(xlWS_mau.Range("A" & CStr(dong_dem)).Value) AndAlso IsNumeric(xlWS_mau.Range("B" & CStr(dong_dem)).Value) AndAlso (xlWS_tonghop.Range("E" & CStr(dong)).Value >= xlWS_mau.Range("A" & CStr(dong_dem)).Value And xlWS_tonghop.Range("E" & CStr(dong)).Value <= xlWS_mau.Range("B" & CStr(dong_dem)).Value) Then
                                 xlWS_tonghop.Range("F" & CStr(dong)).Value = xlWS_mau.Range("C" & CStr(dong_dem)).Value
                             End If
                         Next

@@ -2,7 +2,7 @@ Imports Excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>R1–R9: remarks from the templates, each job from its ribbon control.</summary>
 Public Class RemarkTests
-    Private Shared ReadOnly Scores As Object() = {3, 5.5, Nothing, 7, 9}
+    Private Shared ReadOnly Scores As Object() = {3, 5.5, "vắng", 7, 9}
     Private Shared ReadOnly Remarks As Object() = {"Cần cố gắng nhiều hơn.", "Có tiến bộ, cần cố gắng thêm.", Nothing, "Học khá, chăm chỉ.", "Học tốt, tích cực phát biểu."}
 
     ''' <summary>Numbered students from a row, with a value each in a column (Nothing leaves it blank).</summary>
@@ -82,6 +82,9 @@ Public Class RemarkTests
             h.Book.Sheets("A").Select()
             h.Book.Sheets("D").Select(False)
             h.Click("btn_nx_thcs_thpt_tuyy")
+            h.Fill(h.Form(Of Ho_tro_Excel.Frm_THCS_THPT)(), "btn_nx", {("txtbox_hs_fisrt", "5"), ("txtbox_dtb", ""), ("txtbox_nx", "E")}, DialogResult.Yes)
+            Assert.StartsWith("Thầy (cô) hãy nhập", h.Shown.Last())
+            Assert.All(Column(h, "A", "E", 5), Sub(v) Assert.Null(v))
             h.Fill(h.Form(Of Ho_tro_Excel.Frm_THCS_THPT)(), "btn_nx", fields, DialogResult.Yes)
             Assert.Equal({"Chưa đạt yêu cầu.", "Đạt yêu cầu.", Nothing, "Khá.", "Giỏi."}, Column(h, "A", "E", 5))
             Assert.Equal(Column(h, "A", "E", 5), Column(h, "D", "E", 5))
@@ -98,6 +101,7 @@ Public Class RemarkTests
             Dim written = Column(h, "C", "E", 5)
             Assert.Contains(CStr(written(0)), {"Hoàn thành tốt môn học.", "Nắm vững kiến thức môn học.", "Tích cực học môn học."})
             Assert.Contains(CStr(written(1)), {"Hoàn thành môn học.", "Biết làm bài môn học.", "Có cố gắng môn học."})
+            Assert.Null(written(2))
             Assert.Equal("Cần cố gắng hơn môn học.", written(3))
             Assert.Equal(1, h.OpenBooks)
         End Using
@@ -105,12 +109,14 @@ Public Class RemarkTests
 
     <Fact>
     Public Sub SmasPrimaryByGradeOrByLevel() ' R5
-        Dim book = Harness.MakeBook("smas.xlsx", ("Lop 1A", Students(11, "G", {10, 7, Nothing, 4}).Concat({"E11", "H", "E12", "T", "E14", "C"}).ToArray()))
+        Dim book = Harness.MakeBook("smas.xlsx", ("Lop 1A", Students(11, "G", {10, 7, "vắng", 4}).Concat({"E11", "H", "E12", "T", "E14", "C"}).ToArray()))
         Using h As New Harness(book)
             h.Click("btn_nx_smas_th")
+            h.Fill(h.Form(Of Ho_tro_Excel.Frm_SMAS_TH)(), "btn_nhanxet", {}, DialogResult.Yes)
+            Assert.Equal("Thầy (cô) hãy chọn môn học.", h.Shown.Last())
+            Assert.Equal(1, h.OpenBooks)
             h.Fill(h.Form(Of Ho_tro_Excel.Frm_SMAS_TH)(), "btn_nhanxet", {("combo_monhoc", "Toán")}, DialogResult.Yes)
             Assert.Equal({"Học tốt môn Toán.", "Học khá môn Toán.", Nothing, "Cần cố gắng môn Toán."}, Enumerable.Range(11, 4).Select(Function(r) h.Value(1, "H" & r)).ToArray())
-            h.Book.Activate() ' the template stays open and active, as the user sees it
             h.Click("btn_nx_smas_th")
             h.Fill(h.Form(Of Ho_tro_Excel.Frm_SMAS_TH)(), "btn_nhanxet", {("combo_monhoc", "Đạo Đức")}, DialogResult.Yes)
             Assert.Contains(CStr(h.Value(1, "F11")), {"Hoàn thành tốt môn Đạo đức.", "Nắm vững kiến thức môn Đạo đức.", "Tích cực học môn Đạo đức."})
