@@ -8,10 +8,11 @@ Public Class Frm_STK
         Dim excelBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Dim excelSheet As Microsoft.Office.Interop.Excel.Worksheet = Nothing
 
-        ' A workbook must be open. Otherwise ActiveWorkbook is Nothing, and reading ActiveSheet
-        ' from it throws.
+        ' A workbook must be open. Otherwise ActiveWorkbook is Nothing, there are no cells to
+        ' fill, and nothing is done.
         excelApp = Globals.ThisAddIn.Application
         excelBook = excelApp.ActiveWorkbook
+        If excelBook Is Nothing Then Exit Sub
         excelSheet = CType(excelBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
 
         Dim CellRng As Microsoft.Office.Interop.Excel.Range
@@ -154,7 +155,7 @@ Public Class Frm_STK
                 CellRng.Value = "'0000000000042"
             End If
             If cb_stk.SelectedItem = "Nhân viên 43" Then
-                CellRng.Value = "'0000 000000043"
+                CellRng.Value = "'0000000000043"
             End If
             If cb_stk.SelectedItem = "Nhân viên 44" Then
                 CellRng.Value = "'0000000000044"

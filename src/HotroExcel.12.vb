@@ -103,7 +103,8 @@ Partial Public Class HotroExcel
         sheet = wb.ActiveSheet
 
         For Each cell In app.Selection
-            If cell.Value >= 8 Then
+            ' Text, such as a name in the selection, is not a score and is left.
+            If IsNumeric(cell.Value) AndAlso cell.Value >= 8 Then
                 With cell.Interior
                     .Pattern = Microsoft.Office.Interop.Excel.XlPattern.xlPatternSolid
                     .PatternColorIndex = Microsoft.Office.Interop.Excel.XlPattern.xlPatternAutomatic
@@ -129,9 +130,10 @@ Partial Public Class HotroExcel
 
         For Each cell In app.Selection
             ' Cells with formulas are skipped because writing Value would replace the formula with
-            ' a constant.
-            If Not cell.HasFormula Then
-                cell.Value = UCase(cell.Value)
+            ' a constant, and only text changes. The apostrophe keeps the result text, as in
+            ' Frm_Change_Case.
+            If Not cell.HasFormula And TypeOf cell.Value Is String Then
+                cell.Value = "'" & UCase(cell.Value)
             End If
         Next
     End Sub
@@ -147,8 +149,8 @@ Partial Public Class HotroExcel
         sheet = wb.ActiveSheet
 
         For Each cell In app.Selection
-            If Not cell.HasFormula Then
-                cell.Value = app.WorksheetFunction.Proper(CStr(cell.Value))
+            If Not cell.HasFormula And TypeOf cell.Value Is String Then
+                cell.Value = "'" & app.WorksheetFunction.Proper(CStr(cell.Value))
             End If
         Next
     End Sub
@@ -164,8 +166,8 @@ Partial Public Class HotroExcel
         sheet = wb.ActiveSheet
 
         For Each cell In app.Selection
-            If Not cell.HasFormula Then
-                cell.Value = LCase(cell.Value)
+            If Not cell.HasFormula And TypeOf cell.Value Is String Then
+                cell.Value = "'" & LCase(cell.Value)
             End If
         Next
     End Sub

@@ -17,9 +17,15 @@ Partial Public Class HotroExcel
         bookdesktop = app.ActiveWorkbook
         sheetMaster = bookdesktop.ActiveSheet
         Dim _newsheet As Excel.Worksheet
+        ' Excel rejects a duplicate sheet name, so an earlier "TACH DIEM" must first be renamed or
+        ' deleted; nothing is added until it is.
+        For Each sheet As Excel.Worksheet In bookdesktop.Worksheets
+            If UCase(sheet.Name) = "TACH DIEM" Then
+                MsgBox("Sheet TACH DIEM đã có. Thầy (cô) hãy đổi tên hoặc xóa sheet này rồi tách lại.", , "Thông báo")
+                Exit Sub
+            End If
+        Next
         _newsheet = bookdesktop.Worksheets.Add()
-        ' Excel rejects a duplicate sheet name, so this fails if "TACH DIEM" already exists in the
-        ' workbook.
         _newsheet.Name = "TACH DIEM"
 
         Dim lastrow As Long

@@ -95,9 +95,10 @@ Partial Public Class HotroExcel
                     k = 0
                     ' Scores in sheet TH start at row 4 of column J.
                     For i = 4 To iLastRow Step 1
-                        ' Cells showing no text count as "Chưa kiểm tra"; all others fall into one
-                        ' half-open band, e.g. 6.5 goes to column C and 8 to column B.
-                        If wsTHs.Range("J" & i).Text <> "" Then
+                        ' Cells showing no text count as "Chưa kiểm tra"; numbers fall into one
+                        ' half-open band, e.g. 6.5 goes to column C and 8 to column B, and text such
+                        ' as an exemption note into none.
+                        If wsTHs.Range("J" & i).Text <> "" AndAlso IsNumeric(wsTHs.Range("J" & i).Value) Then
                             If wsTHs.Range("J" & i).Value >= 8 Then
                                 i_1 = i_1 + 1
                             End If

@@ -33,7 +33,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub ColorFromEightFillsHighScores() ' U3
-        Using h As New Harness(Harness.MakeBook("eight.xlsx", ("S", {"A1", 8, "A2", 7.9, "A4", 10})))
+        Using h As New Harness(Harness.MakeBook("eight.xlsx", ("S", {"A1", 8, "A2", 7.9, "A3", "vắng", "A4", 10})))
             SelectCells(h, "A1:A4")
             h.Click("btn_to_mau_tren_8")
             Assert.Equal({Yellow, NoFill, NoFill, Yellow}, h.Fills(1, "A1", "A2", "A3", "A4"))
@@ -66,6 +66,9 @@ Public Class SheetTests
             Assert.Equal({"Họ tên", Nothing, Nothing, "Điểm", "Số câu Lý"}, {ws.Range("A1").Value, ws.Range("B1").Value, ws.Range("C1").Value, ws.Range("D1").Value, ws.Range("E1").Value})
             Assert.Equal({"An", 9.0, 3.0, 1.0, 1.0, 0.75, 0.25, 0.25}, {ws.Range("A2").Value, ws.Range("D2").Value, ws.Range("E2").Value, ws.Range("F2").Value, ws.Range("G2").Value, ws.Range("H2").Value, ws.Range("I2").Value, ws.Range("J2").Value})
             Assert.Equal(0.0, ws.Range("E3").Value)
+            h.Click("btn_tachdiem_Zipgrade")
+            Assert.Equal(2, h.Book.Sheets.Count)
+            Assert.StartsWith("Sheet TACH DIEM đã có", h.Shown.Last())
         End Using
     End Sub
 
@@ -117,25 +120,25 @@ Public Class SheetTests
 
     <Fact>
     Public Sub CaseButtonsLeaveFormulasAndNumbersAlone() ' U9
-        Using h As New Harness(Harness.MakeBook("case.xlsx", ("S", {"A1", "hà nội", "A2", "=B2", "B2", "abc", "A3", "tRẦN đức", "A4", 12})))
-            SelectCells(h, "A1:A4")
+        Using h As New Harness(Harness.MakeBook("case.xlsx", ("S", {"A1", "hà nội", "A2", "=B2", "B2", "abc", "A3", "tRẦN đức", "A4", 12, "A5", "0912345678"})))
+            SelectCells(h, "A1:A6")
             h.Click("btn_convert_in_hoa_toan_bo")
             Assert.Equal({"HÀ NỘI", "abc", "TRẦN ĐỨC"}, h.Values(1, "A1", "A2", "A3"))
             Assert.True(h.Book.Sheets(1).Range("A2").HasFormula)
             h.Click("btn_convert_in_hoa_dau_tu")
             Assert.Equal({"Hà Nội", "Trần Đức"}, h.Values(1, "A1", "A3"))
             h.Click("btn_convert_in_thuong")
-            Assert.Equal({"hà nội", "trần đức", 12.0}, h.Values(1, "A1", "A3", "A4"))
+            Assert.Equal({"hà nội", "trần đức", 12.0, "0912345678", Nothing}, h.Values(1, "A1", "A3", "A4", "A5", "A6"))
         End Using
     End Sub
 
     <Fact>
     Public Sub ChangeCaseFormFromItsSplitButton() ' U10
-        Using h As New Harness(Harness.MakeBook("case2.xlsx", ("S", {"A1", "lê văn tám", "A2", "=A1"})))
-            SelectCells(h, "A1:A2")
+        Using h As New Harness(Harness.MakeBook("case2.xlsx", ("S", {"A1", "lê văn tám", "A2", "=A1", "A3", "007"})))
+            SelectCells(h, "A1:A3")
             h.Click("SplitButton6")
             h.Fill(h.Form(Of Ho_tro_Excel.Frm_Change_Case)(), "btn_ok", {("btn_inhoa_dautu", "True")})
-            Assert.Equal("Lê Văn Tám", h.Value(1, "A1"))
+            Assert.Equal({"Lê Văn Tám", "007"}, h.Values(1, "A1", "A3"))
             Assert.True(h.Book.Sheets(1).Range("A2").HasFormula)
         End Using
     End Sub
@@ -229,6 +232,8 @@ Public Class SheetTests
             h.Fill(h.Form(Of Ho_tro_Excel.Frm_STK)(), "btn_chen_stk", {("cb_stk", "Nhân viên 02")})
             Assert.Equal({"0000000000002", "0000000000002"}, h.Values(1, "C2", "C3"))
             Assert.Equal(4, h.App.ActiveCell.Row)
+            h.Fill(h.Form(Of Ho_tro_Excel.Frm_STK)(), "btn_chen_stk", {("cb_stk", "Nhân viên 43")})
+            Assert.Equal("0000000000043", h.Value(1, "C4"))
         End Using
     End Sub
 End Class
