@@ -15,6 +15,8 @@ Partial Public Class HotroExcel
 
         'Mở file Excel cài cả lớp
         Dim strFile As String = okUng.GetOpenFilename(, , "Chọn file kết nối điểm")
+        ' GetOpenFilename returns False on cancel, and then nothing is done.
+        If strFile = "False" Then Exit Sub
         wbSource = okUng.Workbooks.Open(strFile)
         ' The chosen file must have a sheet named "Sheet1".
         wsSource = wbSource.Sheets("Sheet1")

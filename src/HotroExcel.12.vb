@@ -181,6 +181,8 @@ Partial Public Class HotroExcel
         Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = wb.ActiveSheet
         Dim sheethk2 As Microsoft.Office.Interop.Excel.Worksheet
         Dim last_row As Integer
+        ' The summary row where the next file's students go, so each file lands below the last.
+        Dim next_row As Integer = 2
         Dim strFile As Object
         Dim file As Object
 
@@ -196,18 +198,19 @@ Partial Public Class HotroExcel
                 ' target.
                 wb.Activate()
                 last_row = sheethk2.Range("A" & sheethk2.Rows.Count).End(Microsoft.Office.Interop.Excel.XlDirection.xlUp).Row
-                sheethk2.Range("E2:E" & last_row).Copy(sheet.Range("E2"))
-                sheethk2.Range("F2:F" & last_row).Copy(sheet.Range("H2"))
-                sheethk2.Range("G2:G" & last_row).Copy(sheet.Range("K2"))
-                sheethk2.Range("H2:H" & last_row).Copy(sheet.Range("N2"))
-                sheethk2.Range("I2:I" & last_row).Copy(sheet.Range("Q2"))
-                sheethk2.Range("J2:J" & last_row).Copy(sheet.Range("T2"))
-                sheethk2.Range("K2:K" & last_row).Copy(sheet.Range("W2"))
-                sheethk2.Range("L2:L" & last_row).Copy(sheet.Range("Z2"))
-                sheethk2.Range("M2:M" & last_row).Copy(sheet.Range("AC2"))
-                sheethk2.Range("N2:N" & last_row).Copy(sheet.Range("AF2"))
-                sheethk2.Range("O2:O" & last_row).Copy(sheet.Range("AI2"))
-                sheethk2.Range("P2:P" & last_row).Copy(sheet.Range("AL2"))
+                sheethk2.Range("E2:E" & last_row).Copy(sheet.Range("E" & next_row))
+                sheethk2.Range("F2:F" & last_row).Copy(sheet.Range("H" & next_row))
+                sheethk2.Range("G2:G" & last_row).Copy(sheet.Range("K" & next_row))
+                sheethk2.Range("H2:H" & last_row).Copy(sheet.Range("N" & next_row))
+                sheethk2.Range("I2:I" & last_row).Copy(sheet.Range("Q" & next_row))
+                sheethk2.Range("J2:J" & last_row).Copy(sheet.Range("T" & next_row))
+                sheethk2.Range("K2:K" & last_row).Copy(sheet.Range("W" & next_row))
+                sheethk2.Range("L2:L" & last_row).Copy(sheet.Range("Z" & next_row))
+                sheethk2.Range("M2:M" & last_row).Copy(sheet.Range("AC" & next_row))
+                sheethk2.Range("N2:N" & last_row).Copy(sheet.Range("AF" & next_row))
+                sheethk2.Range("O2:O" & last_row).Copy(sheet.Range("AI" & next_row))
+                sheethk2.Range("P2:P" & last_row).Copy(sheet.Range("AL" & next_row))
+                next_row = next_row + last_row - 1
                 diemhk2.Close()
             Next file
         End If

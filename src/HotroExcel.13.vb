@@ -16,6 +16,8 @@ Partial Public Class HotroExcel
 
         Dim FileToOpen As Object
         Dim FileName As Object
+        ' The summary row where the next file's students go, so each file lands below the last.
+        Dim NextRow As Integer = 2
 
         ' The target sheet is captured before any file is opened, because Workbooks.Open makes the
         ' opened workbook the active one.
@@ -52,21 +54,22 @@ Partial Public Class HotroExcel
                     ThisWb.Activate()
 
                     'HK2
-                    DataWs.Range("E2:E" & LastRow).Copy(ThisWs.Range("F2"))
+                    DataWs.Range("E2:E" & LastRow).Copy(ThisWs.Range("F" & NextRow))
                     ' Each source column lands three columns to the right of the previous target:
                     ' E goes to F, F to I, G to L, and so on up to P to AM.
-                    DataWs.Range("F2:F" & LastRow).Copy(ThisWs.Range("I2"))
+                    DataWs.Range("F2:F" & LastRow).Copy(ThisWs.Range("I" & NextRow))
 
-                    DataWs.Range("G2:G" & LastRow).Copy(ThisWs.Range("L2"))
-                    DataWs.Range("H2:H" & LastRow).Copy(ThisWs.Range("O2"))
-                    DataWs.Range("I2:I" & LastRow).Copy(ThisWs.Range("R2"))
-                    DataWs.Range("J2:J" & LastRow).Copy(ThisWs.Range("U2"))
-                    DataWs.Range("K2:K" & LastRow).Copy(ThisWs.Range("X2"))
-                    DataWs.Range("L2:L" & LastRow).Copy(ThisWs.Range("AA2"))
-                    DataWs.Range("M2:M" & LastRow).Copy(ThisWs.Range("AD2"))
-                    DataWs.Range("N2:N" & LastRow).Copy(ThisWs.Range("AG2"))
-                    DataWs.Range("O2:O" & LastRow).Copy(ThisWs.Range("AJ2"))
-                    DataWs.Range("P2:P" & LastRow).Copy(ThisWs.Range("AM2"))
+                    DataWs.Range("G2:G" & LastRow).Copy(ThisWs.Range("L" & NextRow))
+                    DataWs.Range("H2:H" & LastRow).Copy(ThisWs.Range("O" & NextRow))
+                    DataWs.Range("I2:I" & LastRow).Copy(ThisWs.Range("R" & NextRow))
+                    DataWs.Range("J2:J" & LastRow).Copy(ThisWs.Range("U" & NextRow))
+                    DataWs.Range("K2:K" & LastRow).Copy(ThisWs.Range("X" & NextRow))
+                    DataWs.Range("L2:L" & LastRow).Copy(ThisWs.Range("AA" & NextRow))
+                    DataWs.Range("M2:M" & LastRow).Copy(ThisWs.Range("AD" & NextRow))
+                    DataWs.Range("N2:N" & LastRow).Copy(ThisWs.Range("AG" & NextRow))
+                    DataWs.Range("O2:O" & LastRow).Copy(ThisWs.Range("AJ" & NextRow))
+                    DataWs.Range("P2:P" & LastRow).Copy(ThisWs.Range("AM" & NextRow))
+                    NextRow = NextRow + LastRow - 1
 
 
                     'Dong workbook
@@ -93,6 +96,8 @@ Partial Public Class HotroExcel
 
         Dim FileToOpen As Object
         Dim FileName As Object
+        ' The summary row where the next file's students go, so each file lands below the last.
+        Dim NextRow As Integer = 2
 
         ThisWb = app.ActiveWorkbook
         ThisWs = ThisWb.ActiveSheet
@@ -120,22 +125,23 @@ Partial Public Class HotroExcel
 
                     ThisWb.Activate()
                     ' canam 
-                    DataWs.Range("E2:E" & LastRow).Copy(ThisWs.Range("G2")) ' canam
+                    DataWs.Range("E2:E" & LastRow).Copy(ThisWs.Range("G" & NextRow)) ' canam
                     ' This is the second-term layout shifted one column right: E goes to G, F to
                     ' J, and so on up to P to AN.
-                    DataWs.Range("F2:F" & LastRow).Copy(ThisWs.Range("J2"))
-                    DataWs.Range("G2:G" & LastRow).Copy(ThisWs.Range("M2")) ' su
-                    DataWs.Range("H2:H" & LastRow).Copy(ThisWs.Range("P2")) ' dia
-                    DataWs.Range("I2:I" & LastRow).Copy(ThisWs.Range("S2")) ' anh
-                    DataWs.Range("J2:J" & LastRow).Copy(ThisWs.Range("V2")) ' gdcd
+                    DataWs.Range("F2:F" & LastRow).Copy(ThisWs.Range("J" & NextRow))
+                    DataWs.Range("G2:G" & LastRow).Copy(ThisWs.Range("M" & NextRow)) ' su
+                    DataWs.Range("H2:H" & LastRow).Copy(ThisWs.Range("P" & NextRow)) ' dia
+                    DataWs.Range("I2:I" & LastRow).Copy(ThisWs.Range("S" & NextRow)) ' anh
+                    DataWs.Range("J2:J" & LastRow).Copy(ThisWs.Range("V" & NextRow)) ' gdcd
                     'Tin hoc
-                    DataWs.Range("K2:K" & LastRow).Copy(ThisWs.Range("Y2"))
-                    DataWs.Range("L2:L" & LastRow).Copy(ThisWs.Range("AB2"))
+                    DataWs.Range("K2:K" & LastRow).Copy(ThisWs.Range("Y" & NextRow))
+                    DataWs.Range("L2:L" & LastRow).Copy(ThisWs.Range("AB" & NextRow))
                     'cong nghe
-                    DataWs.Range("M2:M" & LastRow).Copy(ThisWs.Range("AE2"))
-                    DataWs.Range("N2:N" & LastRow).Copy(ThisWs.Range("AH2"))
-                    DataWs.Range("O2:O" & LastRow).Copy(ThisWs.Range("AK2"))
-                    DataWs.Range("P2:P" & LastRow).Copy(ThisWs.Range("AN2"))
+                    DataWs.Range("M2:M" & LastRow).Copy(ThisWs.Range("AE" & NextRow))
+                    DataWs.Range("N2:N" & LastRow).Copy(ThisWs.Range("AH" & NextRow))
+                    DataWs.Range("O2:O" & LastRow).Copy(ThisWs.Range("AK" & NextRow))
+                    DataWs.Range("P2:P" & LastRow).Copy(ThisWs.Range("AN" & NextRow))
+                    NextRow = NextRow + LastRow - 1
 
                     'Dong workbook
                     DataWb.Close()

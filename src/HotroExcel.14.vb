@@ -28,6 +28,8 @@ Partial Public Class HotroExcel
 
         Dim sourceFileName As String = ""
         sourceFileName = AppExcel.GetOpenFilename(,, "Chọn file DanhsachPDK.xls")
+        ' GetOpenFilename returns False on cancel, and then nothing is done.
+        If sourceFileName = "False" Then Exit Sub
         wb_DSPDK = AppExcel.Workbooks.Open(sourceFileName)
 
         ws_DSPDK = wb_DSPDK.Sheets(1)
@@ -53,6 +55,8 @@ Partial Public Class HotroExcel
         ws_THONGTINCB.Range("D3:AH2881").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
         ws_THONGTINCB.Range("D3:AH2881").VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
 
+        ' Fields of an earlier sort stay on the sheet until cleared, and would be applied first.
+        ws_THONGTINCB.Sort.SortFields.Clear()
         With ws_THONGTINCB.Sort
             ' Source data starts on row 5 and lands from row 3, so source row lngLast lands on
             ' lngLast - 2. For example, data in rows 5 to 104 gives lngLast 104 and sort rows 3 to
@@ -89,6 +93,8 @@ Partial Public Class HotroExcel
 
         Dim sourceFileName As String = ""
         sourceFileName = AppExcel.GetOpenFilename(,, "Chọn file DanhsachPDK.xls")
+        ' GetOpenFilename returns False on cancel, and then nothing is done.
+        If sourceFileName = "False" Then Exit Sub
         wb_DSPDK = AppExcel.Workbooks.Open(sourceFileName)
 
         ws_DSPDK = wb_DSPDK.Sheets(1)
@@ -111,10 +117,10 @@ Partial Public Class HotroExcel
 
         With ws_THONGTINCB.Range("B3:AH" & lngLast - 2)
             ' Columns are counted from B, so Columns(4) is E (copied from AI) and Columns(3) is D.
-            ' xlGuess lets Excel decide whether row 3 is a header.
+            ' Row 3 is sorted as data, as in the button above.
             .Sort(key1:=.Columns(4), order1:=Excel.XlSortOrder.xlAscending, key2:=.Columns(3), Type:=Type.Missing,
             order2:=Excel.XlSortOrder.xlAscending, key3:=Type.Missing, order3:=Excel.XlSortOrder.xlAscending,
-            header:=Excel.XlYesNoGuess.xlGuess, OrderCustom:=Type.Missing, MatchCase:=Type.Missing,
+            header:=Excel.XlYesNoGuess.xlNo, OrderCustom:=Type.Missing, MatchCase:=Type.Missing,
             orientation:=Excel.XlSortOrientation.xlSortColumns, SortMethod:=Excel.XlSortMethod.xlPinYin)
         End With
 

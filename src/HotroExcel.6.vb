@@ -26,6 +26,8 @@ Partial Public Class HotroExcel
         ' and scores stay paired even when G has blanks.
         lastrow = wsd.Range("C" & wsd.Rows.Count).End(Excel.XlDirection.xlUp).Row
         filename = appExcel.GetOpenFilename("", , "Chọn file kết nối điểm")
+        ' GetOpenFilename returns False on cancel, and then nothing is done.
+        If filename = "False" Then Exit Sub
         wbnhd = appExcel.Workbooks.Open(filename)
         wsnhd = wbnhd.Sheets("DU LIEU")
 

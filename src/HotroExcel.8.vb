@@ -41,6 +41,8 @@ Partial Public Class HotroExcel
 
         'Mở file cần lấy
         sFileName = xlapp.GetOpenFilename(, , "Chọn file danh sách đã xuất ra từ MS Team")
+        ' GetOpenFilename returns False on cancel, and then nothing more is done.
+        If sFileName = "False" Then Exit Sub
         wbSource_Teams = xlapp.Workbooks.Open(sFileName)
         wsEXP_Teams = wbSource_Teams.Sheets(1)
 

@@ -15,8 +15,10 @@ Partial Public Class HotroExcel
         Dim fNames, fName
 
         fNames = _Application.GetOpenFilename("Microsoft Excel Workbooks (*.xls;*.xlsx),*.xls;*.xlsx", , "Chọn file điểm HK2", , True)
-        ' With multi-select, cancelling the dialog returns False instead of an array of names.
+        ' With multi-select, cancelling the dialog returns False instead of an array of names, and
+        ' then nothing is done.
         If VarType(fNames) = vbBoolean Then
+            Exit Sub
         Else
             ' The returned array starts at 1, so an upper bound above 0 means at least one file
             ' was picked.
@@ -36,48 +38,44 @@ Partial Public Class HotroExcel
                     ' skipped as the header.
                     Rows_diem_Active = Worksheet_diem.Range("A" & Worksheet_diem.Rows.Count).End(Excel.XlDirection.xlUp).Row
                     ' Copy điểm vào HK1
-                    If Left(Right(mybook.Name, 6), 2) = "T6" Or Left(Right(mybook.Name, 5), 1) = "6" Then
-                        ' Positions are counted from the end of the full file name, extension
-                        ' included, so renaming a file or changing its extension changes which
-                        ' block matches.
-                        If Left(Right(mybook.Name, 7), 3) = "HK1" Then
-                            ' Each source column E to P goes to every third summary column, so
-                            ' each subject gets three adjacent columns: semester 1, semester 2,
-                            ' whole year. For example, source H goes to N here, O for semester 2
-                            ' and P for the whole year.
-                            Worksheet_diem.Range("E2:E" & Rows_diem_Active).Copy(Worksheet_Active.Range("E2"))
-                            Worksheet_diem.Range("F2:F" & Rows_diem_Active).Copy(Worksheet_Active.Range("H2"))
-                            Worksheet_diem.Range("G2:G" & Rows_diem_Active).Copy(Worksheet_Active.Range("K2"))
-                            Worksheet_diem.Range("H2:H" & Rows_diem_Active).Copy(Worksheet_Active.Range("N2"))
-                            Worksheet_diem.Range("I2:I" & Rows_diem_Active).Copy(Worksheet_Active.Range("Q2"))
-                            Worksheet_diem.Range("J2:J" & Rows_diem_Active).Copy(Worksheet_Active.Range("T2"))
-                            Worksheet_diem.Range("K2:K" & Rows_diem_Active).Copy(Worksheet_Active.Range("W2"))
-                            Worksheet_diem.Range("L2:L" & Rows_diem_Active).Copy(Worksheet_Active.Range("Z2"))
-                            Worksheet_diem.Range("M2:M" & Rows_diem_Active).Copy(Worksheet_Active.Range("AC2"))
-                            Worksheet_diem.Range("N2:N" & Rows_diem_Active).Copy(Worksheet_Active.Range("AF2"))
-                            Worksheet_diem.Range("O2:O" & Rows_diem_Active).Copy(Worksheet_Active.Range("AI2"))
-                            Worksheet_diem.Range("P2:P" & Rows_diem_Active).Copy(Worksheet_Active.Range("AL2"))
-                        End If
+                    ' Positions are counted from the end of the full file name, extension
+                    ' included, so renaming a file or changing its extension changes which
+                    ' block matches: "Diem 12A1 HK1.xls" goes here.
+                    If Left(Right(mybook.Name, 7), 3) = "HK1" Then
+                        ' Each source column E to P goes to every third summary column, so
+                        ' each subject gets three adjacent columns: semester 1, semester 2,
+                        ' whole year. For example, source H goes to N here, O for semester 2
+                        ' and P for the whole year.
+                        Worksheet_diem.Range("E2:E" & Rows_diem_Active).Copy(Worksheet_Active.Range("E2"))
+                        Worksheet_diem.Range("F2:F" & Rows_diem_Active).Copy(Worksheet_Active.Range("H2"))
+                        Worksheet_diem.Range("G2:G" & Rows_diem_Active).Copy(Worksheet_Active.Range("K2"))
+                        Worksheet_diem.Range("H2:H" & Rows_diem_Active).Copy(Worksheet_Active.Range("N2"))
+                        Worksheet_diem.Range("I2:I" & Rows_diem_Active).Copy(Worksheet_Active.Range("Q2"))
+                        Worksheet_diem.Range("J2:J" & Rows_diem_Active).Copy(Worksheet_Active.Range("T2"))
+                        Worksheet_diem.Range("K2:K" & Rows_diem_Active).Copy(Worksheet_Active.Range("W2"))
+                        Worksheet_diem.Range("L2:L" & Rows_diem_Active).Copy(Worksheet_Active.Range("Z2"))
+                        Worksheet_diem.Range("M2:M" & Rows_diem_Active).Copy(Worksheet_Active.Range("AC2"))
+                        Worksheet_diem.Range("N2:N" & Rows_diem_Active).Copy(Worksheet_Active.Range("AF2"))
+                        Worksheet_diem.Range("O2:O" & Rows_diem_Active).Copy(Worksheet_Active.Range("AI2"))
+                        Worksheet_diem.Range("P2:P" & Rows_diem_Active).Copy(Worksheet_Active.Range("AL2"))
                     End If
                     ' Copy điểm vào HK2
                     Rows_diem_Active = Worksheet_diem.Range("A" & Worksheet_diem.Rows.Count).End(Excel.XlDirection.xlUp).Row
-                    If Left(Right(mybook.Name, 6), 2) = "T6" Or Left(Right(mybook.Name, 5), 1) = "6" Then
-                        If Left(Right(mybook.Name, 7), 3) = "HK2" Then
-                            ' Copy with a destination overwrites the target cells, so a later file
-                            ' with the same tag replaces an earlier one's scores.
-                            Worksheet_diem.Range("E2:E" & Rows_diem_Active).Copy(Worksheet_Active.Range("F2"))
-                            Worksheet_diem.Range("F2:F" & Rows_diem_Active).Copy(Worksheet_Active.Range("I2"))
-                            Worksheet_diem.Range("G2:G" & Rows_diem_Active).Copy(Worksheet_Active.Range("L2"))
-                            Worksheet_diem.Range("H2:H" & Rows_diem_Active).Copy(Worksheet_Active.Range("O2"))
-                            Worksheet_diem.Range("I2:I" & Rows_diem_Active).Copy(Worksheet_Active.Range("R2"))
-                            Worksheet_diem.Range("J2:J" & Rows_diem_Active).Copy(Worksheet_Active.Range("U2"))
-                            Worksheet_diem.Range("K2:K" & Rows_diem_Active).Copy(Worksheet_Active.Range("X2"))
-                            Worksheet_diem.Range("L2:L" & Rows_diem_Active).Copy(Worksheet_Active.Range("AA2"))
-                            Worksheet_diem.Range("M2:M" & Rows_diem_Active).Copy(Worksheet_Active.Range("AD2"))
-                            Worksheet_diem.Range("N2:N" & Rows_diem_Active).Copy(Worksheet_Active.Range("AG2"))
-                            Worksheet_diem.Range("O2:O" & Rows_diem_Active).Copy(Worksheet_Active.Range("AJ2"))
-                            Worksheet_diem.Range("P2:P" & Rows_diem_Active).Copy(Worksheet_Active.Range("AM2"))
-                        End If
+                    If Left(Right(mybook.Name, 7), 3) = "HK2" Then
+                        ' Copy with a destination overwrites the target cells, so a later file
+                        ' with the same tag replaces an earlier one's scores.
+                        Worksheet_diem.Range("E2:E" & Rows_diem_Active).Copy(Worksheet_Active.Range("F2"))
+                        Worksheet_diem.Range("F2:F" & Rows_diem_Active).Copy(Worksheet_Active.Range("I2"))
+                        Worksheet_diem.Range("G2:G" & Rows_diem_Active).Copy(Worksheet_Active.Range("L2"))
+                        Worksheet_diem.Range("H2:H" & Rows_diem_Active).Copy(Worksheet_Active.Range("O2"))
+                        Worksheet_diem.Range("I2:I" & Rows_diem_Active).Copy(Worksheet_Active.Range("R2"))
+                        Worksheet_diem.Range("J2:J" & Rows_diem_Active).Copy(Worksheet_Active.Range("U2"))
+                        Worksheet_diem.Range("K2:K" & Rows_diem_Active).Copy(Worksheet_Active.Range("X2"))
+                        Worksheet_diem.Range("L2:L" & Rows_diem_Active).Copy(Worksheet_Active.Range("AA2"))
+                        Worksheet_diem.Range("M2:M" & Rows_diem_Active).Copy(Worksheet_Active.Range("AD2"))
+                        Worksheet_diem.Range("N2:N" & Rows_diem_Active).Copy(Worksheet_Active.Range("AG2"))
+                        Worksheet_diem.Range("O2:O" & Rows_diem_Active).Copy(Worksheet_Active.Range("AJ2"))
+                        Worksheet_diem.Range("P2:P" & Rows_diem_Active).Copy(Worksheet_Active.Range("AM2"))
                     End If
                     ' Copy điểm vào Cã nm
                     If Left(Right(mybook.Name, 6), 2) = "CN" Then

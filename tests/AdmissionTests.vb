@@ -15,6 +15,9 @@ Public Class AdmissionTests
             "A4", 2, "B4", "HS02", "D4", "Bình", "E4", 1, "F4", "2009", "G4", "Lớp 9B", "J4", "j", "K4", "k", "L4", "l", "N4", "THCS B", "R4", "r", "S4", "s", "U4", "u", "BP4", 6, "AW4", 7, "AX4", 2, "AY4", 3,
             "X4", "N", "Y4", "a", "Z4", "b", "AA4", "c", "AB4", "d", "AC4", "e", "AD4", "f", "AE4", "g"}))
         Using h As New Harness(work)
+            h.App.FileChooser = Function(title, multi) Nothing
+            h.Click("btn_copy_danhsachchitiet_viettel")
+            Assert.Null(h.Value("Danh sach chi tiet", "B2"))
             h.App.FileChooser = Function(title, multi) {source}
             h.Click("btn_copy_danhsachchitiet_viettel")
             Const S = "Danh sach chi tiet"

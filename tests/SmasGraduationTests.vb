@@ -45,6 +45,9 @@ Public Class SmasGraduationTests
     Public Sub SmartTestScoresIntoTheEntryFile() ' S4
         Dim entry = Harness.MakeBook("nhapdiem.xlsx", ("DU LIEU", {"A1", "SBD"}), ("TH", {"A1", "x"}))
         Using h As New Harness(Harness.MakeBook("smarttest.xlsx", ("Bảng điểm cho học sinh", {"C4", "001", "G4", 8, "C5", "002", "C6", "003", "G6", 6.5})))
+            h.App.FileChooser = Function(title, multi) Nothing
+            h.Click("btn_smarttest_to_nhapdiem")
+            Assert.Equal("smarttest.xlsx", h.App.ActiveWorkbook.Name)
             h.App.FileChooser = Function(title, multi) {entry}
             h.Click("btn_smarttest_to_nhapdiem")
             Dim wb = h.App.ActiveWorkbook
@@ -80,6 +83,9 @@ Public Class SmasGraduationTests
     Public Sub RegistrationsSortedByClass() ' G2
         Dim source = Registrations()
         Using h As New Harness(Harness.MakeBook("MAU NHAP TN.xlsx", ("THONGTINCB", {"A1", "Mẫu"})))
+            h.App.FileChooser = Function(title, multi) Nothing
+            h.Click("btn_trichxuat_DanhsachPDK_xeptheolop")
+            Assert.Null(h.Value("THONGTINCB", "C3"))
             h.App.FileChooser = Function(title, multi) {source}
             h.Click("btn_trichxuat_DanhsachPDK_xeptheolop")
             Assert.Equal({"Chi", "Bình", "An"}, Names(h))
@@ -94,10 +100,16 @@ Public Class SmasGraduationTests
     Public Sub RegistrationsSortedByTheListNumber() ' G3
         Dim source = Registrations()
         Using h As New Harness(Harness.MakeBook("MAU NHAP TN.xlsx", ("THONGTINCB", {"B3", 3, "B4", 1, "B5", 2})))
+            h.App.FileChooser = Function(title, multi) Nothing
+            h.Click("btn_trichxuat_danhsach_PDK")
             h.App.FileChooser = Function(title, multi) {source}
             h.Click("btn_trichxuat_danhsach_PDK")
             Assert.Equal({"Bình", "Chi", "An"}, Names(h))
             Assert.Equal(1, h.OpenBooks)
+            Dim shorter = Harness.MakeBook("DanhsachPDK2.xlsx", ("DS", {"A5", 1, "D5", "Dũng", "A6", 2, "D6", "Em"}))
+            h.App.FileChooser = Function(title, multi) {shorter}
+            h.Click("btn_trichxuat_danhsach_PDK")
+            Assert.Equal({"Dũng", "Em"}, h.Values("THONGTINCB", "C3", "C4"))
         End Using
     End Sub
 
@@ -166,41 +178,47 @@ Public Class SmasGraduationTests
         Return Harness.MakeBook(name, ("Sheet1", cells.Concat({"A2", "An", "A3", "Bình"}).ToArray()))
     End Function
 
-    ''' <summary>Runs a merge button on the chosen files; each source column goes to every third column from the first.</summary>
-    Private Shared Sub CheckMerge(button As String, first As String, file As String)
-        Dim chosen = Scores(file)
+    ''' <summary>
+    ''' Runs a merge button on the chosen files; each source column goes to every third column from
+    ''' the first, and a second file's rows go below the first's.
+    ''' </summary>
+    Private Shared Sub CheckMerge(button As String, first As String, ParamArray files As String())
+        Dim chosen = files.Select(AddressOf Scores).ToArray()
         Using h As New Harness()
             h.App.FileChooser = Function(title, multi) Nothing
             h.Click(button)
             Assert.Null(h.Value(1, first & "2"))
-            h.App.FileChooser = Function(title, multi) {chosen}
+            h.App.FileChooser = Function(title, multi) chosen
             h.Click(button)
             Dim firstCol = XLHelper.GetColumnNumberFromLetter(first)
             Dim got = Enumerable.Range(0, 12).Select(Function(i) h.Value(1, XLHelper.GetColumnLetterFromNumber(firstCol + 3 * i) & "2")).ToArray()
             Assert.Equal(Enumerable.Range(1, 12).Select(Function(i) CObj(CDbl(i))).ToArray(), got)
             Assert.Equal(32.0, h.Value(1, XLHelper.GetColumnLetterFromNumber(firstCol + 33) & "3"))
             Assert.Null(h.Value(1, XLHelper.GetColumnLetterFromNumber(firstCol + 1) & "2"))
+            If chosen.Length > 1 Then Assert.Equal({1.0, 32.0}, {h.Value(1, first & "4"), h.Value(1, XLHelper.GetColumnLetterFromNumber(firstCol + 33) & "5")})
             Assert.Equal(1, h.OpenBooks)
         End Using
     End Sub
 
     <Fact>
-    Public Sub CopyScoresByTheTagInTheFileName() ' G8: as written only CN files match
+    Public Sub CopyScoresByTheTagInTheFileName() ' G8
+        CheckMerge("btn_copy_diem_hk2", "E", "Diem 12A1 HK1.xls")
+        CheckMerge("btn_copy_diem_hk2", "F", "Diem 12A1 HK2.xls")
         CheckMerge("btn_copy_diem_hk2", "G", "Diem 12A1 CN.xls")
     End Sub
 
     <Fact>
     Public Sub MergeFirstTerm() ' G9
-        CheckMerge("btn_ghepdiem_hk1", "E", "hk1.xlsx")
+        CheckMerge("btn_ghepdiem_hk1", "E", "hk1.xlsx", "hk1-b.xlsx")
     End Sub
 
     <Fact>
     Public Sub MergeSecondTerm() ' G10
-        CheckMerge("btn_ghepdiem_hk2", "F", "hk2.xlsx")
+        CheckMerge("btn_ghepdiem_hk2", "F", "hk2.xlsx", "hk2-b.xlsx")
     End Sub
 
     <Fact>
     Public Sub MergeWholeYear() ' G11
-        CheckMerge("btn_ghepdiem_cn", "G", "cn.xlsx")
+        CheckMerge("btn_ghepdiem_cn", "G", "cn.xlsx", "cn-b.xlsx")
     End Sub
 End Class
