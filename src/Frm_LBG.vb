@@ -11,6 +11,11 @@ Public Class Frm_LBG
         Dim wb_tuantiep As Excel.Workbook
         Dim sh_hientai As Excel.Worksheet = wb.ActiveSheet
         Dim sh_tuantiep As Excel.Worksheet
+        ' The chosen week titles the new sheet, so one must be chosen first.
+        If Combo_LBG.SelectedItem Is Nothing Then
+            MsgBox("Thầy (cô) hãy chọn tuần.", vbOKOnly, "Thông báo")
+            Exit Sub
+        End If
         Dim NotifText As String = "Chương trình sẽ điền số PPCT cho tuần tiếp theo dựa trên số PPCT hiện tại. Thầy (cô) có muốn tiếp tục?"
         Dim NotifStyle As String = vbYesNo + vbCritical + vbDefaultButton2
         Dim NotifTitle As String = "Thông báo"

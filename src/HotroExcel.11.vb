@@ -91,6 +91,8 @@ Partial Public Class HotroExcel
         ' The last row is taken from column B of the source. All five copies and the fill-downs
         ' use this same row count, so the rows stay aligned.
         WorksheetRows = Sheet.Range("B" & Sheet.Rows.Count).End(Excel.XlDirection.xlUp).Row
+        ' Rows of an earlier, longer list would stay below the new one and join its duplicate check.
+        trang_thai_ho_so.Range("B2:H1500").Value = ""
         Sheet.Range("G2:G" & WorksheetRows).Copy(trang_thai_ho_so.Range("B2"))
         Sheet.Range("H2:H" & WorksheetRows).Copy(trang_thai_ho_so.Range("C2"))
         Sheet.Range("Q2:Q" & WorksheetRows).Copy(trang_thai_ho_so.Range("D2"))

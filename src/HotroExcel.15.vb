@@ -38,6 +38,8 @@ Partial Public Class HotroExcel
         'Xóa dữ liệu cũ và thống kê lại trên sheet THONG KE
         Sheet_thong_ke.Select()
         With Sheet_thong_ke
+            ' Rows, totals and borders of an earlier run go; row 11 holds the formulas filled down.
+            .Range("A12:O1500").Clear()
             Sheet_thong_ke.Range("B11").Value = Sheet_du_lieu.Range("I2").Value 'Tên trường ở dòng đầu tiên
             ' Row 11 holds the first school, so later schools start at row 12. The rank written in
             ' column A is the row minus 10, so row 12 gets 2.

@@ -33,7 +33,7 @@ Public Class AdmissionTests
 
     <Fact>
     Public Sub StatusListCopiedWithItsKey() ' T2
-        Dim work = Harness.MakeBook("ts10.xlsx", ("Danh sach chi tiet", {"A1", "x"}), ("Trang thai HS", {"A2", 1, "G2", "x", "G5", "x"}))
+        Dim work = Harness.MakeBook("ts10.xlsx", ("Danh sach chi tiet", {"A1", "x"}), ("Trang thai HS", {"A2", 1, "G2", "x", "G5", "x", "B4", "M09", "H4", "Chờ"}))
         Dim source = Harness.MakeBook("danh-sach-ho-so.xlsx", ("Sheet1", {"B2", 1, "G2", "M01", "H2", "An", "Q2", "0101", "F2", "9A", "L2", "Chờ", "B3", 2, "G3", "M02", "H3", "Bình", "Q3", "0202", "L3", "Duyệt"}))
         Using h As New Harness(work)
             h.App.FileChooser = Function(title, multi) Nothing
@@ -43,7 +43,7 @@ Public Class AdmissionTests
             h.Click("btn_trich_xuat")
             Const S = "Trang thai HS"
             Assert.Equal({"M01", "An", "0101", "9A", "An0101", Nothing, "Chờ"}, h.Values(S, "B2", "C2", "D2", "E2", "F2", "G2", "H2"))
-            Assert.Equal({1.0, "Bình0202", "Duyệt", Nothing}, h.Values(S, "A3", "F3", "H3", "G5"))
+            Assert.Equal({1.0, "Bình0202", "Duyệt", Nothing, Nothing, Nothing}, h.Values(S, "A3", "F3", "H3", "G5", "B4", "H4"))
             Assert.Equal("Danh sach chi tiet", h.Book.ActiveSheet.Name)
             Assert.Equal("Đã trích xuất trạng thái xong.", h.Shown.Last())
         End Using
@@ -65,6 +65,9 @@ Public Class AdmissionTests
             Assert.Equal(Excel.XlHAlign.xlHAlignCenter, h.Book.Sheets(S).Range("C14").HorizontalAlignment)
             Assert.Equal({"THCS A", "THCS B", "THCS B", 1.0, 2.0}, h.Values("Danh sach chi tiet", "I2", "I3", "I4", "AV3", "AV4"))
             Assert.StartsWith("Đã thực hiện thống kê", h.Shown.Last())
+            h.Book.Sheets("Danh sach chi tiet").Range("I5").Value = "THCS A"
+            h.Click("btn_thong_ke_thcs")
+            Assert.Equal({"THCS A", "THCS B", "Tổng Cộng", Nothing, Nothing}, h.Values(S, "B11", "B12", "B13", "B14", "C14"))
         End Using
     End Sub
 
