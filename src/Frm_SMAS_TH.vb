@@ -24,11 +24,11 @@ Public Class Frm_SMAS_TH
             MsgBox("Thầy (cô) hãy chọn môn học.", 0, "Thông báo")
             Exit Sub
         End If
-        Dim tlbop As String
+        Dim traloi As String
         ' 276 is Yes/No buttons with a critical icon and No as the default button; 6 is the Yes
         ' reply.
-        tlbop = MsgBox("Thầy (cô) có muốn nhập nhận xét cho môn đang chọn?", 276, "Thông báo")
-        If tlbop = 6 Then
+        traloi = MsgBox("Thầy (cô) có muốn nhập nhận xét cho môn đang chọn?", 276, "Thông báo")
+        If traloi = 6 Then
             ' Taken before Open below, because opening the template makes it the active workbook.
             workbook_doc = myapp.ActiveWorkbook
 

@@ -13,14 +13,14 @@ Public Class Frm_THCS_THPT
         Dim adr_tim_nx As Integer
         Dim cmth As String
         Dim rd_cert As Integer
-        Dim x As Microsoft.Office.Interop.Excel.Application = Nothing
+        Dim xlapp As Microsoft.Office.Interop.Excel.Application = Nothing
         Dim wb As Workbook = Nothing
         Dim ws As Worksheet = Nothing
         Dim NXwb As Workbook = Nothing
         Dim NXsheet As Worksheet = Nothing
         Dim rd As New Random
 
-        x = Globals.ThisAddIn.Application
+        xlapp = Globals.ThisAddIn.Application
         ' The first row must be a number and both columns letters, such as 7, D and E, and at most
         ' one box may be ticked; otherwise the cells read below are not the ones meant.
         If Not IsNumeric(txtbox_hs_fisrt.Text) Or txtbox_dtb.Text = "" Or txtbox_dtb.Text Like "*[!A-Za-z]*" Or txtbox_nx.Text = "" Or
@@ -35,13 +35,13 @@ Public Class Frm_THCS_THPT
 
         If permit = vbYes Then
 
-            wb = x.ActiveWorkbook
+            wb = xlapp.ActiveWorkbook
 
             ' The three modes are mutually exclusive; both boxes ticked was refused above.
             If cbox_nxtieuhoc_by_danhgia.Checked = False And cbox_nxtieuhoc_by_diem.Checked = False Then
-                NXwb = x.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+                NXwb = xlapp.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
                 NXsheet = NXwb.Worksheets("nxtrunghoc")
-                x.ActiveWindow.WindowState = XlWindowState.xlMinimized
+                xlapp.ActiveWindow.WindowState = XlWindowState.xlMinimized
                 ' Opening the template makes it the active window. Reactivating the user's
                 ' workbook makes ActiveWindow.SelectedSheets refer to the sheets the user
                 ' selected.
@@ -51,7 +51,7 @@ Public Class Frm_THCS_THPT
                 capnx = NXsheet.Range("A" & NXsheet.Rows.Count).End(XlDirection.xlUp).Row - 1
 
 
-                For Each ws In x.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
+                For Each ws In xlapp.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
                     tx = txtbox_hs_fisrt.Text
                     cmth = ws.Range("A" & tx).Value 'cmth: cột mã thông hiệu (kiểm tra xem là coi đã hết danh sách học sinh hay chưa)
                     ' Column A is scanned down to its first empty cell; tx ends on that empty row,
@@ -90,16 +90,16 @@ Public Class Frm_THCS_THPT
 
             If cbox_nxtieuhoc_by_diem.Checked = True And cbox_nxtieuhoc_by_danhgia.Checked = False Then
 
-                NXwb = x.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+                NXwb = xlapp.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
                 NXsheet = NXwb.Worksheets("nxtieuhoc_diem")
-                x.ActiveWindow.WindowState = XlWindowState.xlMinimized
+                xlapp.ActiveWindow.WindowState = XlWindowState.xlMinimized
                 wb.Activate()
 
                 'Tìm Row cuối của Sheet "nxtieuhoc_diem"
                 capnx = NXsheet.Range("A" & NXsheet.Rows.Count).End(XlDirection.xlUp).Row - 1
 
 
-                For Each ws In x.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
+                For Each ws In xlapp.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
                     tx = txtbox_hs_fisrt.Text
                     cmth = ws.Range("A" & tx).Value 'cmth: cột mã thông hiệu (kiểm tra xem là coi đã hết danh sách học sinh hay chưa)
                     Do While cmth <> ""
@@ -127,12 +127,12 @@ Public Class Frm_THCS_THPT
 
             If cbox_nxtieuhoc_by_danhgia.Checked = True And cbox_nxtieuhoc_by_diem.Checked = False Then
 
-                NXwb = x.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
+                NXwb = xlapp.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
                 NXsheet = NXwb.Worksheets("nxtieuhoc_danhgia")
-                x.ActiveWindow.WindowState = XlWindowState.xlMinimized
+                xlapp.ActiveWindow.WindowState = XlWindowState.xlMinimized
                 wb.Activate()
 
-                For Each ws In x.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
+                For Each ws In xlapp.ActiveWindow.SelectedSheets 'duyệt qua từng sheet chọn
                     tx = txtbox_hs_fisrt.Text
                     cmth = ws.Range("A" & tx).Value 'cmth: cột mã thông hiệu (kiểm tra xem là coi đã hết danh sách học sinh hay chưa)
                     Do While cmth <> ""

@@ -21,9 +21,9 @@ Public Class Frm_danh_so_phongthi
         ' k counts rows in the current room, and reaching 25 moves to the next room. E.g. rows
         ' 5-52 from room 3 give P.3 to rows 5-28 and P.4 to rows 29-52.
         Dim k As Integer = 1
-        Dim dineu As Integer = txt_dong_batdau.Text
-        Dim djconchao As Integer = txt_dong_ketthuc.Text
-        For i = dineu To djconchao Step 1
+        Dim dong_batdau As Integer = txt_dong_batdau.Text
+        Dim dong_ketthuc As Integer = txt_dong_ketthuc.Text
+        For i = dong_batdau To dong_ketthuc Step 1
             sh.Range(txt_cot_danh_so.Text & i).Value = "P." & phong
             k = k + 1
             If k = 25 Then

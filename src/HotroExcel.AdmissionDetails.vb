@@ -5,19 +5,19 @@ Partial Public Class HotroExcel
 
     Private Sub btn_copy_danhsachchitiet_viettel_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles btn_copy_danhsachchitiet_viettel.Click
         'KHai báo biến
-        Dim okUng As Microsoft.Office.Interop.Excel.Application = Nothing
-        okUng = Globals.ThisAddIn.Application
-        Dim wb As Workbook = okUng.ActiveWorkbook
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing
+        xlApp = Globals.ThisAddIn.Application
+        Dim wb As Workbook = xlApp.ActiveWorkbook
         Dim wbSource As Workbook
         ' The active workbook must contain a sheet with exactly this name.
         Dim wsWork As Worksheet = wb.Sheets("Danh sach chi tiet")
         Dim wsSource As Worksheet
 
         'Mở file Excel cài cả lớp
-        Dim strFile As String = okUng.GetOpenFilename(, , "Chọn file kết nối điểm")
+        Dim strFile As String = xlApp.GetOpenFilename(, , "Chọn file kết nối điểm")
         ' GetOpenFilename returns False on cancel, and then nothing is done.
         If strFile = "False" Then Exit Sub
-        wbSource = okUng.Workbooks.Open(strFile)
+        wbSource = xlApp.Workbooks.Open(strFile)
         ' The chosen file must have a sheet named "Sheet1".
         wsSource = wbSource.Sheets("Sheet1")
 
@@ -81,7 +81,7 @@ Partial Public Class HotroExcel
 
         ' Kiểm tra ô lỗi trong vùng nhập liệu
         wsWork.Range("A2:U" & RowCurrent).Select()
-        For Each aCells In okUng.Selection
+        For Each aCells In xlApp.Selection
             If Len(aCells.Value) = 0 Then
                 ' Đối với trường hợp bỏ trống ô
                 With aCells.Interior
@@ -94,7 +94,7 @@ Partial Public Class HotroExcel
         Next
         'Kiểm tra ô lỗi khối DEF
         wsWork.Range("Z2:AB" & RowCurrent).Select()
-        For Each aCells In okUng.Selection
+        For Each aCells In xlApp.Selection
             If Len(aCells.Value) = 0 Then
                 ' Đối với trường hợp bỏ trống ô
                 With aCells.Interior

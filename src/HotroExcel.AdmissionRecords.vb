@@ -16,7 +16,7 @@ Partial Public Class HotroExcel
         Dim sheet As Excel.Worksheet = Nothing
         Dim cellColor As Excel.Interior = Nothing
         Dim i As Integer
-        Dim cellText As Excel.Interior = Nothing
+        Dim cellInterior As Excel.Interior = Nothing
 
         ExcelApp = Globals.ThisAddIn.Application
         ExcelWorkbook = ExcelApp.ActiveWorkbook
@@ -33,37 +33,37 @@ Partial Public Class HotroExcel
         For i = 2 To WorksheetRows
             ' Text is the displayed text, so a cell showing nothing counts as empty.
             If sheet.Range("AE" & i).Text <> "" Or sheet.Range("AF" & i).Text <> "" Or sheet.Range("AG" & i).Text <> "" Then 'Xét 3 điểm, nếu một trong 3 điểm thi <> rỗng thì tô vàng
-                cellText = sheet.Range("B" & i).Interior
-                cellText.Pattern = Excel.XlPattern.xlPatternSolid
-                cellText.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
-                cellText.Color = RGB(255, 255, 0)
-                cellText = Nothing
-                cellText = sheet.Range("C" & i).Interior
-                cellText.Pattern = Excel.XlPattern.xlPatternSolid
-                cellText.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
-                cellText.Color = RGB(255, 255, 0)
-                cellText = Nothing
+                cellInterior = sheet.Range("B" & i).Interior
+                cellInterior.Pattern = Excel.XlPattern.xlPatternSolid
+                cellInterior.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
+                cellInterior.Color = RGB(255, 255, 0)
+                cellInterior = Nothing
+                cellInterior = sheet.Range("C" & i).Interior
+                cellInterior.Pattern = Excel.XlPattern.xlPatternSolid
+                cellInterior.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
+                cellInterior.Color = RGB(255, 255, 0)
+                cellInterior = Nothing
             End If
             If sheet.Range("AE" & i).Text <> "" Then
-                cellText = sheet.Range("AE" & i).Interior
-                cellText.Pattern = Excel.XlPattern.xlPatternSolid
-                cellText.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
-                cellText.Color = RGB(255, 255, 0)
-                cellText = Nothing
+                cellInterior = sheet.Range("AE" & i).Interior
+                cellInterior.Pattern = Excel.XlPattern.xlPatternSolid
+                cellInterior.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
+                cellInterior.Color = RGB(255, 255, 0)
+                cellInterior = Nothing
             End If
             If sheet.Range("AF" & i).Text <> "" Then
-                cellText = sheet.Range("AF" & i).Interior
-                cellText.Pattern = Excel.XlPattern.xlPatternSolid
-                cellText.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
-                cellText.Color = RGB(255, 255, 0)
-                cellText = Nothing
+                cellInterior = sheet.Range("AF" & i).Interior
+                cellInterior.Pattern = Excel.XlPattern.xlPatternSolid
+                cellInterior.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
+                cellInterior.Color = RGB(255, 255, 0)
+                cellInterior = Nothing
             End If
             If sheet.Range("AG" & i).Text <> "" Then
-                cellText = sheet.Range("AG" & i).Interior
-                cellText.Pattern = Excel.XlPattern.xlPatternSolid
-                cellText.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
-                cellText.Color = RGB(255, 255, 0)
-                cellText = Nothing
+                cellInterior = sheet.Range("AG" & i).Interior
+                cellInterior.Pattern = Excel.XlPattern.xlPatternSolid
+                cellInterior.PatternColorIndex = Excel.XlPattern.xlPatternAutomatic
+                cellInterior.Color = RGB(255, 255, 0)
+                cellInterior = Nothing
             End If
         Next
         MsgBox("Đã tô màu HS có lỗi xong.", MsgBoxStyle.OkOnly, "Thông báo")
@@ -175,10 +175,10 @@ Partial Public Class HotroExcel
         trang_thai_ho_so.Range("A2").AutoFill(trang_thai_ho_so.Range("A2:A" & WorksheetRows))
         ' The F formula is filled down again so it covers the current row count.
         trang_thai_ho_so.Range("F2").AutoFill(trang_thai_ho_so.Range("F2:F" & WorksheetRows))
-        Dim xoa_rang_buoc = trang_thai_ho_so.Range("B2:H" & WorksheetRows)
+        Dim vung_sap_xep = trang_thai_ho_so.Range("B2:H" & WorksheetRows)
         ' Sorting B:H by the key in F (column 5 of the range), then by B, puts equal keys in
         ' adjacent rows; the duplicate scan below depends on this order.
-        xoa_rang_buoc.Sort(xoa_rang_buoc.Columns(5), Excel.XlSortOrder.xlAscending, xoa_rang_buoc.Columns(1))
+        vung_sap_xep.Sort(vung_sap_xep.Columns(5), Excel.XlSortOrder.xlAscending, vung_sap_xep.Columns(1))
 
         trang_thai_ho_so.Range("F2:F" & WorksheetRows).Select()
 

@@ -17,10 +17,10 @@ Partial Public Class HotroExcel
     Private Sub btn_trichxuat_danhsach_PDK_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles btn_trichxuat_danhsach_PDK.Click
         Dim AppExcel As Excel.Application = Nothing
         AppExcel = Globals.ThisAddIn.Application
-        Dim ActiveBookname As Excel.Workbook = AppExcel.ActiveWorkbook
+        Dim ActiveBook As Excel.Workbook = AppExcel.ActiveWorkbook
 
         ' The active workbook must contain a sheet named THONGTINCB.
-        Dim ws_THONGTINCB As Excel.Worksheet = ActiveBookname.Sheets("THONGTINCB")
+        Dim ws_THONGTINCB As Excel.Worksheet = ActiveBook.Sheets("THONGTINCB")
 
         Dim wb_DSPDK As Excel.Workbook
         Dim ws_DSPDK As Excel.Worksheet
@@ -72,7 +72,7 @@ Partial Public Class HotroExcel
         wb_DSPDK.Save()
         wb_DSPDK.Close()
 
-        ActiveBookname.Sheets("THONGTINCB").Select
+        ActiveBook.Sheets("THONGTINCB").Select
         MsgBox("Đã hoàn tất trích xuất thông tin từ file DanhsachPDK.xls, thầy cô hãy kiểm tra lại", MsgBoxStyle.DefaultButton1, "Thông báo")
  
     End Sub
@@ -83,9 +83,9 @@ Partial Public Class HotroExcel
     Private Sub btn_trichxuat_DanhsachPDK_xeptheolop_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles btn_trichxuat_DanhsachPDK_xeptheolop.Click
         Dim AppExcel As Excel.Application = Nothing
         AppExcel = Globals.ThisAddIn.Application
-        Dim ActiveBookname As Excel.Workbook = AppExcel.ActiveWorkbook
+        Dim ActiveBook As Excel.Workbook = AppExcel.ActiveWorkbook
 
-        Dim ws_THONGTINCB As Excel.Worksheet = ActiveBookname.Sheets("THONGTINCB")
+        Dim ws_THONGTINCB As Excel.Worksheet = ActiveBook.Sheets("THONGTINCB")
 
         Dim wb_DSPDK As Excel.Workbook
         Dim ws_DSPDK As Excel.Worksheet
@@ -127,7 +127,7 @@ Partial Public Class HotroExcel
         wb_DSPDK.Save()
         wb_DSPDK.Close()
 
-        ActiveBookname.Sheets("THONGTINCB").Select
+        ActiveBook.Sheets("THONGTINCB").Select
         MsgBox("Đã hoàn tất trích xuất thông tin từ file DanhsachPDK.xls, thầy cô hãy kiểm tra lại", MsgBoxStyle.DefaultButton1, "Thông báo")
  
     End Sub 

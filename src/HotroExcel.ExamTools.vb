@@ -99,13 +99,13 @@ Partial Public Class HotroExcel
     End Sub
 
     Private Sub btn_DA_Tohop_TNMaker_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_DA_Tohop_TNMaker.Click
-        Dim appApp As Excel.Application = Nothing
-        appApp = Globals.ThisAddIn.Application
-        appApp.ScreenUpdating = False
+        Dim app As Excel.Application = Nothing
+        app = Globals.ThisAddIn.Application
+        app.ScreenUpdating = False
         Dim bookA, bookB As Excel.Workbook
         Dim sheetSource, sheetTarget As Excel.Worksheet
         'tạo file
-        bookA = appApp.Workbooks.Add()
+        bookA = app.Workbooks.Add()
         sheetTarget = bookA.Sheets("Sheet1")
         sheetTarget.Name = "Table1"
         'Tạo tiêu đề
@@ -115,14 +115,14 @@ Partial Public Class HotroExcel
         sheetTarget.Range("D1").Value = "Đáp án"
         'Tạo hộp thoại đa chọn
         Dim result As Object
-        result = appApp.GetOpenFilename("Microsoft Excel Workbooks (*.xls;*.xlsx),*.xls;*.xlsx", , "Chọn file điểm thành phần", , True)
+        result = app.GetOpenFilename("Microsoft Excel Workbooks (*.xls;*.xlsx),*.xls;*.xlsx", , "Chọn file điểm thành phần", , True)
         ' GetOpenFilename returns the Boolean False on cancel, and an array of paths otherwise.
         If (result.GetType.Name <> "Boolean") Then
             If (UBound(result) > 0) Then
-                Dim firstAddresss As String
-                Dim rangeAddress As Excel.Range
-                For Each firstAddresss In result
-                    bookB = appApp.Workbooks.Open(firstAddresss)
+                Dim fileName As String
+                Dim sortRange As Excel.Range
+                For Each fileName In result
+                    bookB = app.Workbooks.Open(fileName)
                     For Each sheetSource In bookB.Sheets
                         ' Sheets with an empty A1 are skipped.
                         If (sheetSource.Range("A1").Value <> "") Then
@@ -157,13 +157,13 @@ Partial Public Class HotroExcel
                     End Select
                 Next
                 ' Only rows 2 to 2881 are sorted; any rows below stay where they are.
-                rangeAddress = sheetTarget.Range("A2:D2881")
+                sortRange = sheetTarget.Range("A2:D2881")
                 ' The sort is by exam code (column B) first, then by subject (column A).
-                rangeAddress.Sort(Key1:=rangeAddress.Columns(2), Order1:=Excel.XlSortOrder.xlAscending, Key2:=rangeAddress.Columns(1), Header:=Excel.XlYesNoGuess.xlGuess, Orientation:=Excel.XlSortOrientation.xlSortColumns)
+                sortRange.Sort(Key1:=sortRange.Columns(2), Order1:=Excel.XlSortOrder.xlAscending, Key2:=sortRange.Columns(1), Header:=Excel.XlYesNoGuess.xlGuess, Orientation:=Excel.XlSortOrientation.xlSortColumns)
                 MsgBox("Đã ghép đáp án xong, thầy cô hãy kiểm tra lại.")
             End If
         End If
-        appApp.ScreenUpdating = True
+        app.ScreenUpdating = True
 
     End Sub
 

@@ -15,16 +15,16 @@ Partial Public Class HotroExcel
         apps = Globals.ThisAddIn.Application
 
 
-        Dim i, lastrow1, lastrow2, col, row As Integer
+        Dim i, lastrow1, lastrow2, nxRow, row As Integer
         Dim value As String
-        Dim l, r, cot1, ten As String
-        r = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
-        cot1 = 276
-        ten = "Thông báo"
+        Dim traloi, msg, style, title As String
+        msg = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
+        style = 276
+        title = "Thông báo"
 
         ' Style 276 shows Yes/No buttons with the critical icon and No as the default button.
-        l = MsgBox(r, cot1, ten)
-        If l = vbYes Then
+        traloi = MsgBox(msg, style, title)
+        If traloi = vbYes Then
 
             ' Captured before the template is opened, because opening it makes the template the
             ' active workbook.
@@ -35,15 +35,15 @@ Partial Public Class HotroExcel
             apps.ActiveWindow.WindowState = XlWindowState.xlMinimized
             wsNX = wbNX.Worksheets("Sheet1")
 
-            col = 2
-            value = wsNX.Range("A" & col).Value
+            nxRow = 2
+            value = wsNX.Range("A" & nxRow).Value
             Do While Not (value = "")
-                col = col + 1
-                value = wsNX.Range("A" & col).Value
+                nxRow = nxRow + 1
+                value = wsNX.Range("A" & nxRow).Value
             Loop
             ' This is the first empty row in column A of the template. For example, ranges in rows
             ' 2–5 give 6.
-            lastrow1 = col
+            lastrow1 = nxRow
 
             For i = 1 To wb.Sheets.Count
                 ws = wb.Sheets(i)
@@ -63,13 +63,13 @@ Partial Public Class HotroExcel
                     On Error Resume Next
                     ' Rows with no score in column J, or text there, get no comment.
                     If IsNumeric(ws.Range("J" & row).Value) Then
-                        For col = 2 To lastrow1
+                        For nxRow = 2 To lastrow1
 
                             ' Both bounds are inclusive. If ranges overlap, the last matching
                             ' template row wins because it writes over earlier matches.
-                            If IsNumeric(wsNX.Range("A" & col).Value) AndAlso IsNumeric(wsNX.Range("B" & col).Value) AndAlso (ws.Range("J" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("J" & row).Value <= wsNX.Range("B" & col).Value) Then
-                                ws.Range("E" & row).Value = wsNX.Range("C" & col).Value
-                                ws.Range("F" & row).Value = wsNX.Range("D" & col).Value
+                            If IsNumeric(wsNX.Range("A" & nxRow).Value) AndAlso IsNumeric(wsNX.Range("B" & nxRow).Value) AndAlso (ws.Range("J" & row).Value >= wsNX.Range("A" & nxRow).Value And ws.Range("J" & row).Value <= wsNX.Range("B" & nxRow).Value) Then
+                                ws.Range("E" & row).Value = wsNX.Range("C" & nxRow).Value
+                                ws.Range("F" & row).Value = wsNX.Range("D" & nxRow).Value
                             End If
                         Next
                     End If
@@ -94,15 +94,15 @@ Partial Public Class HotroExcel
         apps = Globals.ThisAddIn.Application
 
 
-        Dim i, lastrow1, lastrow2, col, row As Integer
+        Dim i, lastrow1, lastrow2, nxRow, row As Integer
         Dim value As String
-        Dim l, r, cot1, ten As String
-        r = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
-        cot1 = 276
-        ten = "Thông báo"
+        Dim traloi, msg, style, title As String
+        msg = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
+        style = 276
+        title = "Thông báo"
 
-        l = MsgBox(r, cot1, ten)
-        If l = vbYes Then
+        traloi = MsgBox(msg, style, title)
+        If traloi = vbYes Then
 
             wb = apps.ActiveWorkbook
 
@@ -110,13 +110,13 @@ Partial Public Class HotroExcel
             apps.ActiveWindow.WindowState = XlWindowState.xlMinimized
             wsNX = wbNX.Worksheets("Sheet1")
 
-            col = 2
-            value = wsNX.Range("A" & col).Value
+            nxRow = 2
+            value = wsNX.Range("A" & nxRow).Value
             Do While Not (value = "")
-                col = col + 1
-                value = wsNX.Range("A" & col).Value
+                nxRow = nxRow + 1
+                value = wsNX.Range("A" & nxRow).Value
             Loop
-            lastrow1 = col
+            lastrow1 = nxRow
 
             For i = 1 To wb.Sheets.Count
                 ws = wb.Sheets(i)
@@ -131,10 +131,10 @@ Partial Public Class HotroExcel
                 For row = 7 To lastrow2
                     On Error Resume Next
                     If IsNumeric(ws.Range("F" & row).Value) Then
-                        For col = 2 To lastrow1
+                        For nxRow = 2 To lastrow1
 
-                            If IsNumeric(wsNX.Range("A" & col).Value) AndAlso IsNumeric(wsNX.Range("B" & col).Value) AndAlso (ws.Range("F" & row).Value >= wsNX.Range("A" & col).Value And ws.Range("F" & row).Value <= wsNX.Range("B" & col).Value) Then
-                                ws.Range("I" & row).Value = wsNX.Range("C" & col).Value
+                            If IsNumeric(wsNX.Range("A" & nxRow).Value) AndAlso IsNumeric(wsNX.Range("B" & nxRow).Value) AndAlso (ws.Range("F" & row).Value >= wsNX.Range("A" & nxRow).Value And ws.Range("F" & row).Value <= wsNX.Range("B" & nxRow).Value) Then
+                                ws.Range("I" & row).Value = wsNX.Range("C" & nxRow).Value
                             End If
                         Next
                     End If

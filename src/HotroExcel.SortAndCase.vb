@@ -177,9 +177,9 @@ Partial Public Class HotroExcel
         app = Globals.ThisAddIn.Application
 
         Dim wb As Microsoft.Office.Interop.Excel.Workbook = app.ActiveWorkbook
-        Dim diemhk2 As Microsoft.Office.Interop.Excel.Workbook
+        Dim diemhk1 As Microsoft.Office.Interop.Excel.Workbook
         Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = wb.ActiveSheet
-        Dim sheethk2 As Microsoft.Office.Interop.Excel.Worksheet
+        Dim sheethk1 As Microsoft.Office.Interop.Excel.Worksheet
         Dim last_row As Integer
         ' The summary row where the next file's students go, so each file lands below the last.
         Dim next_row As Integer = 2
@@ -192,26 +192,26 @@ Partial Public Class HotroExcel
         If VarType(strFile) = vbBoolean Then
         ElseIf UBound(strFile) > 0 Then
             For Each file In strFile
-                diemhk2 = app.Workbooks.Open(file)
-                sheethk2 = diemhk2.Sheets("Sheet1")
+                diemhk1 = app.Workbooks.Open(file)
+                sheethk1 = diemhk1.Sheets("Sheet1")
                 ' Opening a file makes it the active workbook, so focus is switched back to the
                 ' target.
                 wb.Activate()
-                last_row = sheethk2.Range("A" & sheethk2.Rows.Count).End(Microsoft.Office.Interop.Excel.XlDirection.xlUp).Row
-                sheethk2.Range("E2:E" & last_row).Copy(sheet.Range("E" & next_row))
-                sheethk2.Range("F2:F" & last_row).Copy(sheet.Range("H" & next_row))
-                sheethk2.Range("G2:G" & last_row).Copy(sheet.Range("K" & next_row))
-                sheethk2.Range("H2:H" & last_row).Copy(sheet.Range("N" & next_row))
-                sheethk2.Range("I2:I" & last_row).Copy(sheet.Range("Q" & next_row))
-                sheethk2.Range("J2:J" & last_row).Copy(sheet.Range("T" & next_row))
-                sheethk2.Range("K2:K" & last_row).Copy(sheet.Range("W" & next_row))
-                sheethk2.Range("L2:L" & last_row).Copy(sheet.Range("Z" & next_row))
-                sheethk2.Range("M2:M" & last_row).Copy(sheet.Range("AC" & next_row))
-                sheethk2.Range("N2:N" & last_row).Copy(sheet.Range("AF" & next_row))
-                sheethk2.Range("O2:O" & last_row).Copy(sheet.Range("AI" & next_row))
-                sheethk2.Range("P2:P" & last_row).Copy(sheet.Range("AL" & next_row))
+                last_row = sheethk1.Range("A" & sheethk1.Rows.Count).End(Microsoft.Office.Interop.Excel.XlDirection.xlUp).Row
+                sheethk1.Range("E2:E" & last_row).Copy(sheet.Range("E" & next_row))
+                sheethk1.Range("F2:F" & last_row).Copy(sheet.Range("H" & next_row))
+                sheethk1.Range("G2:G" & last_row).Copy(sheet.Range("K" & next_row))
+                sheethk1.Range("H2:H" & last_row).Copy(sheet.Range("N" & next_row))
+                sheethk1.Range("I2:I" & last_row).Copy(sheet.Range("Q" & next_row))
+                sheethk1.Range("J2:J" & last_row).Copy(sheet.Range("T" & next_row))
+                sheethk1.Range("K2:K" & last_row).Copy(sheet.Range("W" & next_row))
+                sheethk1.Range("L2:L" & last_row).Copy(sheet.Range("Z" & next_row))
+                sheethk1.Range("M2:M" & last_row).Copy(sheet.Range("AC" & next_row))
+                sheethk1.Range("N2:N" & last_row).Copy(sheet.Range("AF" & next_row))
+                sheethk1.Range("O2:O" & last_row).Copy(sheet.Range("AI" & next_row))
+                sheethk1.Range("P2:P" & last_row).Copy(sheet.Range("AL" & next_row))
                 next_row = next_row + last_row - 1
-                diemhk2.Close()
+                diemhk1.Close()
             Next file
         End If
     End Sub
