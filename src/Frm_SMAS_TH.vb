@@ -25,10 +25,8 @@ Public Class Frm_SMAS_TH
             Exit Sub
         End If
         Dim traloi As String
-        ' 276 is Yes/No buttons with a critical icon and No as the default button; 6 is the Yes
-        ' reply.
-        traloi = MsgBox("Thầy (cô) có muốn nhập nhận xét cho môn đang chọn?", 276, "Thông báo")
-        If traloi = 6 Then
+        traloi = MsgBox("Thầy (cô) có muốn nhập nhận xét cho môn đang chọn?", vbYesNo + vbCritical + vbDefaultButton2, "Thông báo")
+        If traloi = vbYes Then
             ' Taken before Open below, because opening the template makes it the active workbook.
             workbook_doc = myapp.ActiveWorkbook
 
@@ -128,7 +126,7 @@ Public Class Frm_SMAS_TH
             Next
             workbook_data.Close()
             Me.Close()
-            MsgBox("Chương trình đã khởi tạo nhận xét ban đầu xong. Thầy cô vui lòng kiểm tra và bổ sung nhé.", 0, "Thông báo")
+            MsgBox("Chương trình đã khởi tạo nhận xét ban đầu xong. Thầy cô vui lòng kiểm tra và bổ sung nhé.", vbOKOnly, "Thông báo")
 
         End If
 

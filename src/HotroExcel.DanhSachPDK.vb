@@ -73,7 +73,7 @@ Partial Public Class HotroExcel
         wb_DSPDK.Close()
 
         ActiveBook.Sheets("THONGTINCB").Select
-        MsgBox("Đã hoàn tất trích xuất thông tin từ file DanhsachPDK.xls, thầy cô hãy kiểm tra lại", MsgBoxStyle.DefaultButton1, "Thông báo")
+        MsgBox("Đã hoàn tất trích xuất thông tin từ file DanhsachPDK.xls, thầy cô hãy kiểm tra lại", MsgBoxStyle.OkOnly, "Thông báo")
  
     End Sub
 
@@ -128,7 +128,7 @@ Partial Public Class HotroExcel
         wb_DSPDK.Close()
 
         ActiveBook.Sheets("THONGTINCB").Select
-        MsgBox("Đã hoàn tất trích xuất thông tin từ file DanhsachPDK.xls, thầy cô hãy kiểm tra lại", MsgBoxStyle.DefaultButton1, "Thông báo")
+        MsgBox("Đã hoàn tất trích xuất thông tin từ file DanhsachPDK.xls, thầy cô hãy kiểm tra lại", MsgBoxStyle.OkOnly, "Thông báo")
  
     End Sub 
 End Class

@@ -50,8 +50,8 @@ Partial Public Class HotroExcel
         Dim style As String
         Dim title As String
         msg = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
-        ' 276 is vbYesNo + vbCritical + vbDefaultButton2, so pressing Enter answers No.
-        style = 276
+        ' No is the default button, so pressing Enter answers No.
+        style = vbYesNo + vbCritical + vbDefaultButton2
         title = "Thông báo"
 
         traloi = MsgBox(msg, style, title)
@@ -138,7 +138,7 @@ Partial Public Class HotroExcel
         Dim style As String
         Dim title As String
         msg = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
-        style = 276
+        style = vbYesNo + vbCritical + vbDefaultButton2
         title = "Thông báo"
         Dim vnedu As String
         Dim vnedu2 As String

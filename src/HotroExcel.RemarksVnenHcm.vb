@@ -19,10 +19,9 @@ Partial Public Class HotroExcel
         Dim value As String
         Dim traloi, msg, style, title As String
         msg = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
-        style = 276
+        style = vbYesNo + vbCritical + vbDefaultButton2
         title = "Thông báo"
 
-        ' Style 276 shows Yes/No buttons with the critical icon and No as the default button.
         traloi = MsgBox(msg, style, title)
         If traloi = vbYes Then
 
@@ -98,7 +97,7 @@ Partial Public Class HotroExcel
         Dim value As String
         Dim traloi, msg, style, title As String
         msg = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
-        style = 276
+        style = vbYesNo + vbCritical + vbDefaultButton2
         title = "Thông báo"
 
         traloi = MsgBox(msg, style, title)

@@ -233,7 +233,7 @@ Partial Public Class HotroExcel
                     xlWS_.UsedRange.Copy(xlWS_moi.Cells(dong_int + 1, "A"))
                 End If
             Next
-            MsgBox("Đã gộp các sheet về sheet" & xlWS_moi.Name, 0, "Thông báo")
+            MsgBox("Đã gộp các sheet về sheet" & xlWS_moi.Name, vbOKOnly, "Thông báo")
         Else
             Exit Sub
         End If
