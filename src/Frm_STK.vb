@@ -13,7 +13,7 @@ Public Class Frm_STK
         excelApp = Globals.ThisAddIn.Application
         excelBook = excelApp.ActiveWorkbook
         If excelBook Is Nothing Then Exit Sub
-        excelSheet = CType(excelBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
+        excelSheet = excelBook.ActiveSheet
 
         Dim CellRng As Microsoft.Office.Interop.Excel.Range
 

@@ -51,7 +51,7 @@ Partial Public Class HotroExcel
         appExcel = Globals.ThisAddIn.Application
 
         ' The path is joined without a separator, so GetAppDataPath must return one at its end.
-        wbMauNX = appExcel.Workbooks.Open((GetAppDataPath() & "mauNX.xlsx"))
+        wbMauNX = appExcel.Workbooks.Open(GetAppDataPath() & "mauNX.xlsx")
 
         appExcel.ActiveWindow.WindowState = Excel.XlWindowState.xlMaximized
         MsgBox("Thầy (cô) chỉnh sửa nhận xét rồi lưu lại file mẫu để sử dụng cho các lần tiếp theo.", MsgBoxStyle.OkOnly, "Thông báo")

@@ -161,8 +161,6 @@ Partial Public Class HotroExcel
         Dim ThisWb As Workbook
         Dim ThisWs As Worksheet
 
-        app = Globals.ThisAddIn.Application
-
 
         Dim message As String, style, ketqua, caption As String
         '  Thiết lập thông điệp.
@@ -174,7 +172,7 @@ Partial Public Class HotroExcel
         ketqua = MsgBox(message, style, caption)   ' Hiển thị thông điệp.
         '  Chết lập nút được ấn
 
-        If CDbl(ketqua) = vbYes Then          ' 6: Nếu nút chọn là nút Yes.
+        If ketqua = vbYes Then          ' 6: Nếu nút chọn là nút Yes.
 
             ThisWb = app.ActiveWorkbook
             ThisWs = ThisWb.ActiveSheet

@@ -12,12 +12,7 @@ Partial Public Class HotroExcel
 
     Private Sub btn_suaNX_Click(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs)
         Dim xlapp As Excel.Application = Nothing
-        Dim xlbook As Excel.Workbook = Nothing
-        Dim xlsheet As Excel.Worksheet = Nothing
         Dim xlbook1 As Excel.Workbook = Nothing
-        Dim i, j, k As Integer
-        Dim h As String
-        Dim x As Integer
 
         xlapp = Globals.ThisAddIn.Application
         ' The path is joined without a separator, so GetAppDataPath must return a folder ending in

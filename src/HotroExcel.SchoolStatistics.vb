@@ -18,8 +18,8 @@ Partial Public Class HotroExcel
         App_thongke.ScreenUpdating = False
         Workbook_thongke = App_thongke.ActiveWorkbook
         ' Both sheets are looked up by their exact names, so the workbook must contain them.
-        Sheet_du_lieu = CType(Workbook_thongke.Sheets("Danh sach chi tiet"), Worksheet)
-        Sheet_thong_ke = CType(Workbook_thongke.Sheets("THONG KE"), Worksheet)
+        Sheet_du_lieu = Workbook_thongke.Sheets("Danh sach chi tiet")
+        Sheet_thong_ke = Workbook_thongke.Sheets("THONG KE")
         'Sắp xếp Sheet_du_lieu theo tên trường (cột I)
         Row_du_lieu_max = Sheet_du_lieu.Range("A" & Sheet_du_lieu.Rows.Count).End(XlDirection.xlUp).Row 'Chỉ kiểm tra cột A là đủ
         Sheet_du_lieu.Select()

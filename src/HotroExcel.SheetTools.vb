@@ -30,7 +30,7 @@ Partial Public Class HotroExcel
 
         xlApp = Globals.ThisAddIn.Application
         Dim msg As String = "Chương trình sẽ nhập nhận xét HS tự động cho các file excel đang mở. Bạn có muốn tiếp tục?"
-        Dim style As String = CInt(MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2)
+        Dim style As MsgBoxStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2
         Dim title As String = "Thông báo"
         Dim response As String = MsgBox(msg, style, title)
         If response = MsgBoxResult.Yes Then
@@ -212,7 +212,7 @@ Partial Public Class HotroExcel
         Dim sheet_cnt As Long
         Dim dong_int As Long
         Dim msg As String = "Chương trình sẽ gộp các sheet vào sheet mới. Bạn có muốn tiếp tục?"
-        Dim style As String = CInt(MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2)
+        Dim style As MsgBoxStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2
         Dim title As String = "Thông báo"
         Dim response As String = MsgBox(msg, style, title)
         If response = MsgBoxResult.Yes Then
@@ -282,7 +282,7 @@ Partial Public Class HotroExcel
         Dim col As Long
 
         Dim msg As String = "Chương trình sẽ tạo bảng đáp án ở cuối file để xử lí với Slide PowerPoint. Bạn có muốn tiếp tục?"
-        Dim style As String = CInt(MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2)
+        Dim style As MsgBoxStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2
         Dim title As String = "Thông báo"
         Dim response As String = MsgBox(msg, style, title)
         If response = MsgBoxResult.Yes Then
