@@ -77,7 +77,7 @@ Partial Public Class HotroExcel
                         Worksheet_diem.Range("O2:O" & Rows_diem_Active).Copy(Worksheet_Active.Range("AJ2"))
                         Worksheet_diem.Range("P2:P" & Rows_diem_Active).Copy(Worksheet_Active.Range("AM2"))
                     End If
-                    ' Copy điểm vào Cã nm
+                    ' Copy điểm vào Cả năm
                     If Left(Right(mybook.Name, 6), 2) = "CN" Then
                         ' This check does not depend on the semester tag, and a file matching no
                         ' block is closed without copying anything.
