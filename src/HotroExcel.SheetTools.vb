@@ -163,9 +163,9 @@ Partial Public Class HotroExcel
     Private Sub btn_Tim_Min_Click(sender As Object, e As RibbonControlEventArgs) Handles btn_Tim_Min.Click
         Dim xlApp As Excel.Application = Nothing
         Dim xlWB As Excel.Workbook = Nothing
-        Dim dong_cuoi As Integer
+        Dim so_nhom As Integer
         Dim dong_cuoi_TH As Integer
-        Dim cot As Integer
+        Dim nhom As Integer
         Dim dong As Integer
         Dim min As Double
         Dim xlWS_TH As Excel.Worksheet
@@ -177,15 +177,15 @@ Partial Public Class HotroExcel
         xlWS_TKe = xlWB.Worksheets("THONG KE")
         ' Groups are listed from row 6. For example, a last used row of 25 in A gives 19 groups,
         ' in rows 6 to 24.
-        dong_cuoi = xlWS_TKe.Range("A" & CStr(xlWS_TKe.Rows.Count)).End(Excel.XlDirection.xlUp).Row - 6
+        so_nhom = xlWS_TKe.Range("A" & CStr(xlWS_TKe.Rows.Count)).End(Excel.XlDirection.xlUp).Row - 6
         dong_cuoi_TH = xlWS_TH.Range("A" & CStr(xlWS_TH.Rows.Count)).End(Excel.XlDirection.xlUp).Row
 
-        For cot = 1 To dong_cuoi
+        For nhom = 1 To so_nhom
             ' A group with no scores keeps this starting value of 10, and scores above 10 are
             ' never taken as the minimum.
             min = 10
             For dong = 4 To dong_cuoi_TH
-                If xlWS_TH.Range("D" & CStr(dong)).Value = xlWS_TKe.Range("B" & CStr(cot + 5)).Value Then
+                If xlWS_TH.Range("D" & CStr(dong)).Value = xlWS_TKe.Range("B" & CStr(nhom + 5)).Value Then
                     ' The Text check skips blank cells, whose Value would otherwise compare as 0
                     ' and become the minimum.
                     If (xlWS_TH.Range("H" & CStr(dong)).Value < min And xlWS_TH.Range("H" & CStr(dong)).Text <> "") Then
@@ -193,7 +193,7 @@ Partial Public Class HotroExcel
                     End If
                 End If
             Next
-            xlWB.Worksheets("THONG KE").Range("F" & CStr(cot + 5)) = min
+            xlWB.Worksheets("THONG KE").Range("F" & CStr(nhom + 5)) = min
         Next
         xlWS_TKe.Select()
         ' Pasting values over K2 and K4 replaces their formulas with the current results.
